@@ -101,7 +101,8 @@ Public Class FormColor
             mWriter.Write(mText)
         Next
         mWriter.Close()
-        Me.Close()
+        ' OK tells FormMain to read the rewritten file again.
+        Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
 End Class

@@ -19,8 +19,9 @@ Public Class FormKai
             MsgBox("階層を入れてください")
             Return
         End If
-        ' Hiding rather than closing keeps mKaiCopy readable by the caller.
-        Hide()
+        ' Ending the dialog with a result, rather than closing it, keeps mKaiCopy readable by the
+        ' caller; Mono's ShowDialog does not return on Hide.
+        Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
     Public Sub SetDefault(ByVal tStartName As String)

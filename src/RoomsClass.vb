@@ -127,6 +127,8 @@ Public Class RoomsClass
     ''' </summary>
     Public Sub ShowALL(ByVal tDGV As DataGridView)
         Dim zYY, zXX, zFlag, zRow As Integer
+        ' Mono's grid fails to remove the row that holds the current cell, so it is let go first.
+        tDGV.CurrentCell = Nothing
         tDGV.RowCount = 0
         tDGV.RowCount = LayerCount * (NodeMax + 2)
         ' For wide grids, columns are added one at a time with FillWeight 1. With the default
@@ -2133,6 +2135,11 @@ Err_Renamed:
         StateMain(5).Name = "検査完了"
         StateMain(5).Name2 = "検査完了"
         StateMain(5).Color = RGB(255, 222, 173)
+
+        '右クリックメニューに状況を追加
+        For zXX As Integer = 0 To StateCount - 1
+            AddHandler tContextMenuStripGrid.Items.Add(StateMain(zXX).Name2).Click, AddressOf FormMain.StateLevel
+        Next
     End Sub
     Public Function GetStateName2(ByVal tLecel As Integer) As String
         GetStateName2 = StateMain(tLecel).Name2
