@@ -630,7 +630,8 @@ Public Class FormMain
         ' 入力された値を調べるセルが新規行のものでないことを確認する
         If e.RowIndex <> dgv.NewRowIndex Then
             ' セルが変更されており、コミットされていないことを確認する
-            If dgv.IsCurrentCellDirty Then
+            ' Mono never sets IsCurrentCellDirty, so a changed value in the editor counts as well.
+            If dgv.IsCurrentCellDirty OrElse (dgv.IsCurrentCellInEditMode AndAlso CStr(e.FormattedValue) <> CStr(dgv.Item(e.ColumnIndex, e.RowIndex).FormattedValue)) Then
 
                 '入力された部屋番号を求める
                 RoomMain.GetLayerAndGroup(e.RowIndex, iLayer, iGroup, iNodeID)

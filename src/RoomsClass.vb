@@ -145,7 +145,11 @@ Public Class RoomsClass
         tDGV.ReadOnly = False
         tDGV.DefaultCellStyle.BackColor = Color.White
         tDGV.Columns(0).ReadOnly = True
-        tDGV.Columns(1).ReadOnly = True
+        ' Column 1 is made read-only cell by cell: Mono's BeginEdit refuses every cell of a
+        ' read-only column, even the layer name cell opened again below.
+        For zRow = 0 To tDGV.RowCount - 1
+            tDGV.Item(1, zRow).ReadOnly = True
+        Next
         tDGV.Columns(2).ReadOnly = True
 
 

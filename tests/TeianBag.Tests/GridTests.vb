@@ -71,7 +71,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub J3_EntrySumsDeletesAndRefusesComma()
+    Public Sub J3_EntrySumsDeletesAndRefusesCommaAndEmptyFloorName()
         Run(Sub()
                 Dim f = Start()
                 Dim g = f.DataGridViewMain
@@ -91,6 +91,10 @@ Public Class GridTests
                 Assert.True(comma.Handled)
                 g.CancelEdit()
 
+                Edit(g, 1, 0, "")
+                Assert.Equal("5F", g(1, 0).Value)
+                Edit(g, 1, 0, "RF")
+                Assert.Equal("RF", g(1, 0).Value)
             End Sub)
     End Sub
 End Class
