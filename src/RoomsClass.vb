@@ -997,9 +997,9 @@ Err_Renamed:
                         tDGV.Item(3 + zXX, zRowStart + zRow).Style.BackColor = SystemColors.AppWorkspace
 
                         ' Group 0 node 2 is the colour row. That row shows only while the colour
-                        ' flag is on.
+                        ' flag is on and group 0 is shown.
                         If zYY = 0 And zFlag = 2 Then
-                            tDGV.Rows(zRowStart + zRow).Visible = FormMain.pColorUseFlag
+                            tDGV.Rows(zRowStart + zRow).Visible = FormMain.pColorUseFlag And GroupMain(0).VisibleFlag
                         End If
 
                     Else
@@ -1008,7 +1008,7 @@ Err_Renamed:
                             ' The colour cell is painted with the colour named in it; unknown
                             ' names give white.
                             tDGV.Item(3 + zXX, zRowStart + zRow).Style.BackColor = ColorTranslator.FromOle(GetColor(LayerMain(tIndex).Rooms(zXX).Main(zYY).Value(zFlag)))
-                            tDGV.Rows(zRowStart + zRow).Visible = FormMain.pColorUseFlag
+                            tDGV.Rows(zRowStart + zRow).Visible = FormMain.pColorUseFlag And GroupMain(0).VisibleFlag
 
                         Else
                             If IsNumeric(LayerMain(tIndex).Rooms(zXX).Main(zYY).StateLevel) Then

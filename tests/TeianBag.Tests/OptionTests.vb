@@ -80,7 +80,7 @@ Public Class OptionTests
                 Dim g = f.DataGridViewMain
                 NewGrid(f, 2)
                 Raise(f.CheckBoxBui0, "OnClick", EventArgs.Empty)
-                Assert.Equal({False, True}, {g.Rows(RowOf(f, 5, 0, 2)).Visible, g.Rows(RowOf(f, 5, 0, 7)).Visible})
+                Assert.Equal({False, False, True}, {g.Rows(RowOf(f, 5, 0, 2)).Visible, g.Rows(RowOf(f, 5, 0, 4)).Visible, g.Rows(RowOf(f, 5, 0, 7)).Visible})
                 Assert.True(f.ButtonBuzai.Enabled)
                 For Each box In {f.CheckBoxBui1, f.CheckBoxBui2, f.CheckBoxBui3, f.CheckBoxBui4, f.CheckBoxBui5, f.CheckBoxBui6, f.CheckBoxBui7}
                     Raise(box, "OnClick", EventArgs.Empty)
