@@ -26,6 +26,8 @@ Public Class FormKai
 
     Public Sub SetDefault(ByVal tStartName As String)
         mStartKaiName = tStartName
+        ' A dialog closed without a copy leaves 0, so the last copy is not made again.
+        mKaiCopy = 0
         LabelStart.Text = mStartKaiName
     End Sub
 End Class

@@ -344,7 +344,8 @@ Public Class FormMain
                 Temp = e.RowIndex - iNodeIDMax + 2
 
                 ' The cell stores the colour name, and the back colour is taken from GetColor's
-                ' OLE value for that name.
+                ' OLE value for that name. An open editor is ended first, as in SetTypeID.
+                DataGridViewMain.EndEdit()
                 DataGridViewMain.Item(e.ColumnIndex, Temp).Value = TempColorName
                 '選択色指定を行う
                 DataGridViewMain.Item(e.ColumnIndex, Temp).Style.BackColor = ColorTranslator.FromOle(RoomMain.GetColor(TempColorName))
@@ -361,6 +362,7 @@ Public Class FormMain
                         Temp = Temp + 1
                     End If
 
+                    DataGridViewMain.EndEdit()
                     DataGridViewMain.Item(e.ColumnIndex, Temp).Value = mNodeSetName(SelectTypeIndex)
 
                 End If
@@ -403,6 +405,7 @@ Public Class FormMain
             ' above.
             If DataGridViewMain.Item(DataGridViewMain.CurrentCell.ColumnIndex, DataGridViewMain.CurrentCell.RowIndex).ReadOnly = False And DataGridViewMain.CurrentCell.ColumnIndex > 2 And TempiIDMax >= 0 Then
                 DataGridViewMain.Item(DataGridViewMain.CurrentCell.ColumnIndex, DataGridViewMain.CurrentCell.RowIndex).Value = ""
+                RoomMain.ShowGoukei(DataGridViewMain, DataGridViewMain.CurrentCell.RowIndex)
             End If
         End If
     End Sub
@@ -458,6 +461,7 @@ Public Class FormMain
             CheckBoxBui6.Checked = tHides(6)
             CheckBoxBui7.Checked = tHides(7)
             CheckBoxBui8.Checked = tHides(8)
+            TypeHide()
             Me.DataGridViewMain.Refresh()
         End If
     End Sub
@@ -595,10 +599,10 @@ Public Class FormMain
 
     Private Sub ButtonColor_Click(sender As System.Object, e As System.EventArgs) Handles ButtonColor.Click
         If pEditMode = 3 Then
-            ' The grid is captured and colours reloaded only on OK. The buttons and grid are
-            ' redrawn either way.
+            ' The grid is captured before the dialog, so edits survive the redraw; colours are
+            ' reloaded only on OK. The buttons and grid are redrawn either way.
+            RoomMain.GetDGVData(Me.DataGridViewMain)
             If FormColor.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                RoomMain.GetDGVData(Me.DataGridViewMain)
                 RoomMain.LoadColor()
             End If
             TypeButtonsCreate(0)
@@ -1161,6 +1165,8 @@ Public Class FormMain
     Private Sub ButtonGroupNameChange_Click(sender As Object, e As EventArgs) Handles ButtonGroupNameChange.Click
         Dim FormGroupName As New FormGroupName
         FormGroupName.Owner = Me
+        ' The grid is captured before the dialog, so edits survive the ShowALL redraw afterwards.
+        RoomMain.GetDGVData(Me.DataGridViewMain)
 
 
         If FormGroupName.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then

@@ -1628,7 +1628,10 @@ Err_Renamed:
         Dim zXX, zFlag As Integer
 
         If tRoomID >= LayerRoomCount Then Exit Sub
-        ' Pending grid edits are read first, or the redraw below would discard them.
+        ' Pending grid edits are read first, or the redraw below would discard them. An open
+        ' editor (Mono opens one on a click of the current cell) is ended first, or it would write
+        ' its old text back over the new values.
+        tDGV.EndEdit()
         GetDGVData(tDGV)
 
 

@@ -83,7 +83,7 @@ Public Class GridTests
 
                 g.CurrentCell = g(4, row)
                 Raise(g, "OnKeyDown", New KeyEventArgs(Keys.Delete))
-                Assert.Equal("", g(4, row).Value)
+                Assert.Equal({"", "2"}, {g(4, row).Value, CStr(g(1, row).Value)})
 
                 g.BeginEdit(True)
                 Dim comma As New KeyPressEventArgs(","c)

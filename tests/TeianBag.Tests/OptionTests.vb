@@ -15,6 +15,8 @@ Public Class OptionTests
                 CellClick(f, 3, row)
                 Assert.Equal("ベージュ", g(3, row).Value)
                 Assert.Equal(Color.FromArgb(250, 191, 143).ToArgb(), g(3, row).Style.BackColor.ToArgb())
+                Answer(AddressOf f.ButtonColor.PerformClick, Sub(d) d.Close())
+                Assert.Equal("ベージュ", g(3, row).Value)
 
                 Answer(AddressOf f.ButtonColor.PerformClick,
                        Sub(d)
@@ -42,7 +44,7 @@ Public Class OptionTests
                 ChooseMode(f, "オプション")
                 Assert.Equal({"壁紙A", "壁紙B"}, Buttons(f).Select(Function(b) b.Text))
                 Buttons(f)(1).PerformClick()
-                CellClick(f, 3, RowOf(f, 5, 0, 7))
+                CellClick(f, 3, RowOf(f, 5, 0, 8))
                 Assert.Equal("壁紙B", g(3, RowOf(f, 5, 0, 8)).Value)
 
                 IO.File.Delete(opt)
@@ -59,6 +61,7 @@ Public Class OptionTests
                 Dim f = Start()
                 Dim seen As New List(Of String)
                 NewGrid(f, 2)
+                Edit(f.DataGridViewMain, 3, RowOf(f, 5, 0, 2), "5")
                 Answer(AddressOf f.ButtonGroupNameChange.PerformClick,
                        Sub(d)
                            Dim n = CType(d, FormGroupName)
@@ -69,7 +72,7 @@ Public Class OptionTests
                            n.ButtonOK.PerformClick()
                        End Sub, Reply(DialogResult.OK, seen))
                 Assert.Equal({"同じ名称は使用出来ません。"}, seen)
-                Assert.Equal({"床材", "床材", "数量"}, {f.CheckBoxBui1.Text, f.DataGridViewMain(0, RowOf(f, 5, 0, 7)).Value, f.DataGridViewMain(2, RowOf(f, 5, 0, 7)).Value})
+                Assert.Equal({"床材", "床材", "数量", "5"}, {f.CheckBoxBui1.Text, f.DataGridViewMain(0, RowOf(f, 5, 0, 7)).Value, f.DataGridViewMain(2, RowOf(f, 5, 0, 7)).Value, f.DataGridViewMain(3, RowOf(f, 5, 0, 2)).Value})
             End Sub)
     End Sub
 
@@ -79,6 +82,7 @@ Public Class OptionTests
                 Dim f = Start()
                 Dim g = f.DataGridViewMain
                 NewGrid(f, 2)
+                f.ButtonSave.PerformClick()
                 Raise(f.CheckBoxBui0, "OnClick", EventArgs.Empty)
                 Assert.Equal({False, False, True}, {g.Rows(RowOf(f, 5, 0, 2)).Visible, g.Rows(RowOf(f, 5, 0, 4)).Visible, g.Rows(RowOf(f, 5, 0, 7)).Visible})
                 Assert.True(f.ButtonBuzai.Enabled)
@@ -86,6 +90,9 @@ Public Class OptionTests
                     Raise(box, "OnClick", EventArgs.Empty)
                 Next
                 Assert.False(f.ButtonBuzai.Enabled)
+                ' 読込 brings back the saved groups, and with them 部材設定.
+                Answer(AddressOf f.ButtonLoad.PerformClick, Reply(DialogResult.Yes, New List(Of String)))
+                Assert.True(f.ButtonBuzai.Enabled)
             End Sub)
     End Sub
 

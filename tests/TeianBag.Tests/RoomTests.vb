@@ -20,7 +20,7 @@ Public Class RoomTests
                 Assert.Equal({"A", "0"}, {g(3, TypeRow(f, 0)).Value, g(3, TypeRow(f, 0, 2)).Value})
                 b(0).PerformClick()
                 CellClick(f, 3, TypeRow(f, 0, 2))
-                Assert.Equal("-", g(3, TypeRow(f, 0)).Value)
+                Assert.Equal({"-", ""}, {g(3, TypeRow(f, 0)).Value, g(3, TypeRow(f, 0, 2)).Value})
                 Assert.Equal(SystemColors.AppWorkspace, g(3, TypeRow(f, 0, 2)).Style.BackColor)
             End Sub)
     End Sub
@@ -71,6 +71,10 @@ Public Class RoomTests
                        End Sub, Reply(DialogResult.OK, seen))
                 Assert.Equal({"階層を入れてください"}, seen)
                 Assert.Equal({"A", "9", "A", "9", "-"}, {g(3, TypeRow(f, 1)).Value, g(3, TypeRow(f, 1, 2)).Value, g(3, TypeRow(f, 2)).Value, g(3, TypeRow(f, 2, 2)).Value, g(3, TypeRow(f, 3)).Value})
+                ' Closed with ×, the dialog copies nothing.
+                f.RoomMain.SetTypeID(g, 0, 1, 0)
+                Answer(AddressOf f.階層タイプコピーToolStripMenuItem.PerformClick, Sub(d) d.Close())
+                Assert.Equal("-", g(3, TypeRow(f, 1)).Value)
             End Sub)
     End Sub
 

@@ -129,8 +129,15 @@ Module Ui
         target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {args.GetType()}, Nothing).Invoke(target, {args})
     End Sub
 
+    ''' <summary>
+    ''' A click on a room cell as Mono makes it: the cell becomes current, and a click on the
+    ''' current cell opens its editor, which ends when the grid is left.
+    ''' </summary>
     Sub CellClick(f As FormMain, col As Integer, row As Integer)
+        f.DataGridViewMain.CurrentCell = f.DataGridViewMain(col, row)
+        f.DataGridViewMain.BeginEdit(True)
         Raise(f.DataGridViewMain, "OnCellClick", New DataGridViewCellEventArgs(col, row))
+        f.DataGridViewMain.EndEdit()
     End Sub
 
     ''' <summary>Types text into a cell through its editing control.</summary>
