@@ -4,7 +4,7 @@ Public Class FormGroupName
         Dim i As Integer
         Dim j As Integer
         For i = 0 To DataGridViewName.RowCount - 1
-            For j = i + 1 To DataGridViewName.RowCount - 2
+            For j = i + 1 To DataGridViewName.RowCount - 1
                 ' Blank names are skipped, so several rows may be left empty.
                 If DataGridViewName(0, i).Value <> "" Then
                     If DataGridViewName(0, i).Value = DataGridViewName(0, j).Value Then

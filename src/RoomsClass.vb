@@ -2158,8 +2158,8 @@ Err_Renamed:
         GetStateColor = StateMain(tLecel).Color
     End Function
     ''' <summary>
-    ''' Each colour name maps to its position followed by its OLE value. Example: "ブラウン" at position
-    ''' 1 gives "1" &amp; RGB(151, 71, 60) = "13950487".
+    ''' Each colour name maps to its position and its OLE value, separated by a comma. Example:
+    ''' "ブラウン" at position 1 gives "1," &amp; RGB(151, 71, 60) = "1,3950487".
     ''' </summary>
     Public Sub LoadColor()
 
@@ -2171,9 +2171,9 @@ Err_Renamed:
         ' the file.
         If Dir(pFilePathColorDat, FileAttribute.Normal) = "" Then
 
-            htColor.Add("ブラウン", "1" & RGB(151, 71, 60))
-            htColor.Add("ベージュ", "2" & RGB(250, 191, 143))
-            htColor.Add("ミディアム", "3" & RGB(191, 191, 191))
+            htColor.Add("ブラウン", "1," & RGB(151, 71, 60))
+            htColor.Add("ベージュ", "2," & RGB(250, 191, 143))
+            htColor.Add("ミディアム", "3," & RGB(191, 191, 191))
 
             Dim SW As System.IO.StreamWriter
             SW = New System.IO.StreamWriter(pFilePathColorDat, False, System.Text.Encoding.GetEncoding("shift_jis"))
@@ -2200,7 +2200,7 @@ Err_Renamed:
                 zCSV = Split(tLine, ",")
 
                 ' Hashtable.Add throws on a duplicate name, which ends the load.
-                htColor.Add(zCSV(0), zZZ & RGB(zCSV(1), zCSV(2), zCSV(3)))
+                htColor.Add(zCSV(0), zZZ & "," & RGB(zCSV(1), zCSV(2), zCSV(3)))
 
                 zZZ = zZZ + 1
             Loop
@@ -2224,8 +2224,8 @@ Err_Renamed:
         Dim aka As String
         aka = htColor(tColorName)
 
-        ' Drops the position prefix, so "13950487" gives 3950487.
-        Return CLng(Right(aka, Len(aka) - 1))
+        ' Drops the position, so "1,3950487" gives 3950487.
+        Return CLng(Split(aka, ",")(1))
     End Function
     Public Function GetColorName(ByVal tIndex As String) As String
         GetColorName = "未定"
@@ -2239,8 +2239,7 @@ Err_Renamed:
         Else
             For Each de As DictionaryEntry In htColor
                 zZZZ = de.Value
-                zZZZ = Left(zZZZ, 1)
-                ' Only the first character of the stored value is compared.
+                zZZZ = Split(zZZZ, ",")(0)
                 If tIndex = zZZZ Then
                     GetColorName = de.Key
                     Exit For

@@ -34,6 +34,20 @@ Public Class OptionTests
     End Sub
 
     <Fact>
+    Public Sub J9_ColoursFromTheTenthOnKeepTheirNamesColoursAndFile()
+        Run(Sub()
+                Dim lines = Enumerable.Range(1, 11).Select(Function(i) "C" & i.ToString("00") & "," & i & ",0,0").ToArray()
+                IO.File.WriteAllLines(IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "Color.dat"), lines)
+                Dim f = Start()
+                ChooseMode(f, "色設定")
+                Assert.Equal({"未定"}.Concat(lines.Select(Function(l) l.Split(","c)(0))), Buttons(f).Select(Function(b) b.Text))
+                Assert.Equal(Color.FromArgb(11, 0, 0).ToArgb(), Buttons(f)(11).BackColor.ToArgb())
+                Answer(AddressOf f.ButtonColor.PerformClick, Sub(d) CType(d, FormColor).ButtonEnd.PerformClick())
+                Assert.Equal(lines, IO.File.ReadAllLines(pFilePathColorDat))
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub J10_NodeModeButtonsComeFromTheOptFileWhichOptionSettingCreates()
         Run(Sub()
                 Dim opt = IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "オプション.opt")
@@ -68,10 +82,13 @@ Public Class OptionTests
                            n.DataGridViewName(0, 1).Value = "床下地"
                            n.ButtonOK.PerformClick()
                            n.DataGridViewName(0, 1).Value = "床材"
+                           n.DataGridViewName(0, 8).Value = "床材"
+                           n.ButtonOK.PerformClick()
+                           n.DataGridViewName(0, 8).Value = ""
                            n.DataGridViewName(1, 1).Value = "数量"
                            n.ButtonOK.PerformClick()
-                       End Sub, Reply(DialogResult.OK, seen))
-                Assert.Equal({"同じ名称は使用出来ません。"}, seen)
+                       End Sub, Reply(DialogResult.OK, seen), Reply(DialogResult.OK, seen))
+                Assert.Equal({"同じ名称は使用出来ません。", "同じ名称は使用出来ません。"}, seen)
                 Assert.Equal({"床材", "床材", "数量", "5"}, {f.CheckBoxBui1.Text, f.DataGridViewMain(0, RowOf(f, 5, 0, 7)).Value, f.DataGridViewMain(2, RowOf(f, 5, 0, 7)).Value, f.DataGridViewMain(3, RowOf(f, 5, 0, 2)).Value})
             End Sub)
     End Sub
