@@ -182,7 +182,8 @@ Public Class FormBuzai
                 FormMain.RoomMain.GetTypeBuzai(DataGridViewBuzai, mTypeID)
             End If
         End If
-        mTypeID = ComboStr(ComboBoxType.SelectedIndex, 0)
+        ' Item i shows row i + 1 of ComboStr; mTypeID is the type's 0-based position, its ID - 1.
+        mTypeID = CInt(ComboStr(ComboBoxType.SelectedIndex + 1, 0)) - 1
         FormMain.RoomMain.SetTypeBuzai(DataGridViewBuzai, mTypeID)
         ChangeReference()
         BuiShow()
@@ -290,6 +291,11 @@ Public Class FormBuzai
 
     Private Sub DataGridViewBuzai1_UserDeletingRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles DataGridViewBuzai.UserDeletingRow
         mChengeFlag = True
+    End Sub
+
+    Private Sub DataGridViewBuzai_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridViewBuzai.KeyDown
+        ' Mono deletes the selected rows on Delete without raising UserDeletingRow.
+        If e.KeyCode = Keys.Delete Then mChengeFlag = True
     End Sub
 
     Private Sub ComboBoxBugakari_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxBugakari.SelectedIndexChanged
@@ -419,11 +425,33 @@ Public Class FormBuzai
     End Sub
 
     ''' <summary>
-    ''' Because this event is handled, even with an empty body, the grid does not show its default
-    ''' error dialog, for example when a cell value is missing from its combo table.
+    ''' Because this event is handled, the grid does not show its default error dialog, for example
+    ''' when a cell value is missing from its combo table. Mono's combo cell does not map the chosen
+    ''' text to its value, so committing a category fails here: the editor's value is then set and
+    ''' the edit ended, as a commit would.
     ''' </summary>
     Private Sub DataGridViewList_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles DataGridViewList.DataError
+        Dim tCombo As ComboBox = TryCast(DataGridViewList.EditingControl, ComboBox)
+        If tCombo IsNot Nothing AndAlso (e.Context And DataGridViewDataErrorContexts.Commit) <> 0 Then
+            Dim tValue As Object = tCombo.SelectedValue
+            DataGridViewList.CancelEdit()
+            DataGridViewList(e.ColumnIndex, e.RowIndex).Value = tValue
+            DataGridView1_CellEndEdit(sender, New DataGridViewCellEventArgs(e.ColumnIndex, e.RowIndex))
+        End If
+    End Sub
 
+    ''' <summary>
+    ''' Mono's combo cell shows its value as it is, so a category is shown here by its name.
+    ''' </summary>
+    Private Sub DataGridView_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles DataGridViewList.CellFormatting, DataGridViewBuzai.CellFormatting
+        Dim tColumn As DataGridViewComboBoxColumn = TryCast(DirectCast(sender, DataGridView).Columns(e.ColumnIndex), DataGridViewComboBoxColumn)
+        If tColumn Is Nothing OrElse tColumn.DataSource IsNot dtTbl2 Then Exit Sub
+        For Each tRow As DataRow In dtTbl2.Rows
+            If CStr(tRow("Value")) = CStr(e.Value) Then
+                e.Value = tRow("Display")
+                e.FormattingApplied = True
+            End If
+        Next
     End Sub
 
     Private Sub DataGridView1_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridViewList.CellEndEdit
@@ -513,8 +541,8 @@ Public Class FormBuzai
 
             Case 4
 
-                ' A non-numeric cost is reverted. A changed cost is not copied into
-                ' DataGridViewBuzai here and reaches only ChangeBuzaiAll.
+                ' A non-numeric cost is reverted. A changed cost is copied into DataGridViewBuzai,
+                ' as the unit is, and into the saved types through ChangeBuzaiAll.
                 If Not IsNumeric(DataGridViewList(e.ColumnIndex, e.RowIndex).Value) Then
                     MessageBox.Show("原価を入力してください")
                     targetRow.Cells(4).Value = mChangeBuzaiTanka
@@ -522,6 +550,15 @@ Public Class FormBuzai
                 End If
 
                 If mChangeBuzaiTanka = DataGridViewList(e.ColumnIndex, e.RowIndex).Value Then Exit Sub
+
+                'DataGridViewBuzai更新
+                For Count = 0 To DataGridViewBuzai.RowCount - 1
+                    If DataGridViewBuzai(0, Count).Visible And mChangeBuzaiName = DataGridViewBuzai(0, Count).Value And _
+                       mChangeBuzaiShiire = DataGridViewBuzai(3, Count).Value And _
+                       mChangeBuzaiKamoku = DataGridViewBuzai(5, Count).Value Then
+                        DataGridViewBuzai(4, Count).Value = DataGridViewList(e.ColumnIndex, e.RowIndex).Value
+                    End If
+                Next
 
             Case 8
 
@@ -583,6 +620,10 @@ Public Class FormBuzai
             ' イベントハンドラを追加 
             AddHandler tb.KeyPress, AddressOf dataGridViewTextBox_KeyPress
         End If
+        ' Mono does not set a combo editor to the cell's value when its column has a DataSource.
+        If TypeOf e.Control Is ComboBox Then
+            DirectCast(e.Control, ComboBox).SelectedValue = DirectCast(sender, DataGridView).CurrentCell.Value
+        End If
     End Sub
 
     Private Sub dataGridViewTextBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
@@ -599,6 +640,22 @@ Public Class FormBuzai
             MessageBox.Show("使用されている部材は削除できません")
             e.Cancel = True
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Mono deletes the selected rows on Delete without raising UserDeletingRow, so the same check
+    ''' runs here on each selected row. Letting go of the selection keeps every row.
+    ''' </summary>
+    Private Sub DataGridViewList_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridViewList.KeyDown
+        If e.KeyCode <> Keys.Delete Then Exit Sub
+        For Each tRow As DataGridViewRow In DataGridViewList.SelectedRows
+            If FormMain.RoomMain.CheckDelBuzaiList(DataGridViewBuzai, tRow.Cells(0).Value) = True Then
+                MessageBox.Show("使用されている部材は削除できません")
+                DataGridViewList.ClearSelection()
+                e.Handled = True
+                Exit Sub
+            End If
+        Next
     End Sub
 
     ''' <summary>

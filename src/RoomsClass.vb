@@ -2356,14 +2356,15 @@ Err_Renamed:
     End Sub
 
     ''' <summary>
-    ''' tTypeID is the 0-based type position. Lines are matched to AllBuzai by name only.
+    ''' tTypeID is the 0-based type position. Lines are matched to AllBuzai on group, name, supplier
+    ''' and Flag, as CreateBuzaiList tells them apart.
     ''' </summary>
     Private Sub TypeBuzaiPlus(ByVal tTypeID As Integer)
         Dim zZZ, zZZZ As Integer
         Dim zKouri As String
         For zZZ = 0 To TypeMain(tTypeID).BuzaiCount - 1
             For zZZZ = 0 To AllBuzaiCount - 1
-                If AllBuzai(zZZZ).Name = TypeMain(tTypeID).Buzai(zZZ).Name Then
+                If AllBuzai(zZZZ).BuiID = TypeMain(tTypeID).Buzai(zZZ).BuiID And AllBuzai(zZZZ).Name = TypeMain(tTypeID).Buzai(zZZ).Name And AllBuzai(zZZZ).Shiire = TypeMain(tTypeID).Buzai(zZZ).Shiire And AllBuzai(zZZZ).Flag = TypeMain(tTypeID).Buzai(zZZ).Flag Then
                     ' Quantities add per room: a line of 2 in a type used by 3 rooms sums to 6.
                     AllBuzai(zZZZ).Suryou = AllBuzai(zZZZ).Suryou + TypeMain(tTypeID).Buzai(zZZ).Suryou
                     ' Konkyo adds the type's first node value for the line's group, such as an
@@ -2375,12 +2376,13 @@ Err_Renamed:
                     Exit For
                 End If
             Next
-            ' A name not yet listed is appended with this room's quantity.
+            ' A line not yet listed is appended with this room's quantity.
             If zZZZ = AllBuzaiCount Then
                 If AllBuzaiCount > AllBuzaiLimit Then
                     AllBuzaiLimit = AllBuzaiLimit + 100
                     ReDim Preserve AllBuzai(AllBuzaiLimit)
                 End If
+                AllBuzai(zZZZ).BuiID = TypeMain(tTypeID).Buzai(zZZ).BuiID
                 AllBuzai(zZZZ).Name = TypeMain(tTypeID).Buzai(zZZ).Name
                 AllBuzai(zZZZ).Tani = TypeMain(tTypeID).Buzai(zZZ).Tani
                 AllBuzai(zZZZ).Suryou = TypeMain(tTypeID).Buzai(zZZ).Suryou

@@ -12,6 +12,7 @@ Public Class BuzaiTests
                Sub(d)
                    Dim t = CType(d, FormTypeCreate)
                    t.DataGridViewTypeCreate(3, 0).Value = area
+                   t.DataGridViewTypeCreate(7, 0).Value = area
                    t.ButtonOK.PerformClick()
                End Sub)
         Return f
@@ -60,15 +61,34 @@ Public Class BuzaiTests
                            Edit(list, 0, board + 1, "合板2")
                            Edit(list, 4, board + 1, "abc")
                            Assert.Equal({"合板2", "石膏ボード", "900"}, {list(0, board).Value, list(0, board + 1).Value, list(4, board + 1).Value})
-                           list.CurrentCell = list(0, board)
-                           Dim deleting As New DataGridViewRowCancelEventArgs(list.Rows(board))
-                           Raise(list, "OnUserDeletingRow", deleting)
-                           Assert.True(deleting.Cancel)
+                           Edit(list, 4, board, "1300")
+                           Assert.Equal("1300", b.DataGridViewBuzai(4, 0).Value)
+                           ' A category chosen in the combo editor (Mono fails to parse its text).
+                           list.CurrentCell = list(8, board)
+                           list.BeginEdit(True)
+                           CType(list.EditingControl, ComboBox).SelectedValue = 1
+                           list.EndEdit()
+                           Assert.Equal({"1", "労務費", "1"}, {CStr(list(8, board).Value), CStr(list(8, board).FormattedValue), CStr(b.DataGridViewBuzai(5, 0).Value)})
+                           ' Mono deletes the selected rows on Delete without UserDeletingRow.
+                           list.ClearSelection()
+                           list.Rows(board).Selected = True
+                           Raise(list, "OnKeyDown", New KeyEventArgs(Keys.Delete))
+                           Assert.Equal("合板2", list(0, board).Value)
                            b.ButtonEnd.PerformClick()
                        End Sub, AddMaterial("合板", "1200", "1.5"), AddMaterial("石膏ボード", "900", "1"),
                        Reply(DialogResult.OK, seen), Reply(DialogResult.OK, seen), Reply(DialogResult.OK, seen), Reply(DialogResult.OK, seen), Reply(DialogResult.Yes, seen))
                 Assert.Equal({"部材名を入力してください", "部材名が重複しています", "原価を入力してください", "使用されている部材は削除できません", "変更を反映しますか？"}, seen)
-                Assert.Contains(",合板2,6,", IO.File.ReadAllText(pFilePathBagType, ShiftJis))
+                Assert.Contains(",合板2,6,本,1300,営業企画部,1,", IO.File.ReadAllText(pFilePathBagType, ShiftJis))
+
+                ' A line deleted from the type's grid counts as a change.
+                Answer(AddressOf f.ButtonBuzai.PerformClick,
+                       Sub(d)
+                           Dim b = CType(d, FormBuzai)
+                           b.DataGridViewBuzai.Rows(0).Selected = True
+                           Raise(b.DataGridViewBuzai, "OnKeyDown", New KeyEventArgs(Keys.Delete))
+                           b.ButtonEnd.PerformClick()
+                       End Sub, Reply(DialogResult.Yes, seen))
+                Assert.DoesNotContain(",合板2,", IO.File.ReadAllText(pFilePathBagType, ShiftJis))
             End Sub)
     End Sub
 
@@ -86,6 +106,11 @@ Public Class BuzaiTests
                            Dim last = b.DataGridViewList.RowCount - 1
                            Assert.Equal({"合板", "山田建材", "1"}, {b.DataGridViewList(0, last).Value, b.DataGridViewList(2, last).Value, CStr(b.DataGridViewList(9, last).Value)})
                            Assert.True(b.DataGridViewList.Rows(last).Visible)
+                           ' Opening the supplier's combo editor and leaving it changes nothing.
+                           b.DataGridViewList.CurrentCell = b.DataGridViewList(2, last)
+                           b.DataGridViewList.BeginEdit(True)
+                           b.DataGridViewList.EndEdit()
+                           Assert.Equal("山田建材", b.DataGridViewList(2, last).Value)
                            b.ButtonEnd.PerformClick()
                        End Sub,
                        Sub(d)
@@ -134,6 +159,16 @@ Public Class BuzaiTests
     Public Sub J16_ReferenceValuesAreKeptAndShownBesideTheRadioButtons()
         Run(Sub()
                 Dim f = StartWithArea(2, "4")
+                ' Type B, area 6, is put first in the display order, as a click on the name header does.
+                Answer(AddressOf f.ButtonTypeCreate.PerformClick,
+                       Sub(d)
+                           Dim t = CType(d, FormTypeCreate)
+                           t.ButtonAdd.PerformClick()
+                           t.DataGridViewTypeCreate(1, 1).Value = "B"
+                           t.DataGridViewTypeCreate(3, 1).Value = "6"
+                           t.DataGridViewTypeCreate.Sort(t.DataGridViewTypeCreate.Columns(1), ComponentModel.ListSortDirection.Descending)
+                           t.ButtonOK.PerformClick()
+                       End Sub)
                 Dim setReference = Sub(d As Form)
                                        Dim r = CType(d, FormGroupReference)
                                        r.DataGridViewReference(0, 0).Value = "壁面積"
@@ -143,6 +178,10 @@ Public Class BuzaiTests
                 Answer(AddressOf f.ButtonBuzai.PerformClick,
                        Sub(d)
                            Dim b = CType(d, FormBuzai)
+                           Assert.Equal({"B", "6"}, {b.ComboBoxType.Text, b.LabelMenseki1.Text})
+                           b.ComboBoxType.SelectedIndex = 1
+                           Assert.Equal({"A", "4"}, {b.ComboBoxType.Text, b.LabelMenseki1.Text})
+                           b.ComboBoxType.SelectedIndex = 0
                            b.ButtonSetReference.PerformClick()
                            Assert.Equal({"True", "壁面積", "8"}, {b.RadioAtai2.Visible.ToString(), b.RadioAtai2.Text, b.LabelMenseki2.Text})
                            b.RadioAtai2.Checked = True
@@ -172,15 +211,19 @@ Public Class BuzaiTests
                            b.ButtonNewBuzai.PerformClick()
                            b.ButtonNewBuzai.PerformClick()
                            TakeLast(b, 2)
+                           ' 合板 again, in 床仕上: its quantity is summed apart from 床下地's.
+                           b.ComboBoxBui.SelectedIndex = 1
+                           b.ButtonNewBuzai.PerformClick()
+                           TakeLast(b, 1)
                            b.ButtonEnd.PerformClick()
-                       End Sub, AddMaterial("合板", "1200", "2"), AddMaterial("施工費", "500", "1", 1), Reply(DialogResult.Yes, seen))
+                       End Sub, AddMaterial("合板", "1200", "2"), AddMaterial("施工費", "500", "1", 1), AddMaterial("合板", "1200", "1"), Reply(DialogResult.Yes, seen))
                 For room = 0 To 2
                     f.RoomMain.SetTypeID(g, 1, 0, room)
                 Next
                 Answer(AddressOf f.ButtonEnd.PerformClick, Reply(DialogResult.OK, seen))
                 Assert.True(f.IsDisposed)
                 Dim lines = IO.File.ReadAllLines(pFilePathBuzaiGenka, ShiftJis)
-                Assert.Equal({"材料費", "合板", "6", "労務費", "施工費", "3"}, {lines(0), lines(1).Split(","c)(1), lines(1).Split(","c)(4), lines(2), lines(3).Split(","c)(1), lines(3).Split(","c)(4)})
+                Assert.Equal({"材料費", "1,合板,6", "2,合板,3", "労務費", "1,施工費,3"}, lines.Select(Function(l) String.Join(",", l.Split(","c).Where(Function(x, i) i < 2 OrElse i = 4))))
             End Sub)
     End Sub
 
