@@ -13,11 +13,12 @@ Public Class FormColor
         ReDim mColor(mColorCount)
         ComboBoxColor.Items.Clear()
         For i As Integer = 0 To mColorCount - 1
-            ' Colour names are numbered from 1; blank names are not listed.
+            ' Colour names are numbered from 1; blank names are not listed, so each colour is kept
+            ' at its item's index.
             Dim mColorName As String = FormMain.RoomMain.GetColorName(i + 1)
             If mColorName <> "" Then
                 ComboBoxColor.Items.Add(mColorName)
-                mColor(i) = FormMain.RoomMain.GetColor(mColorName)
+                mColor(ComboBoxColor.Items.Count - 1) = FormMain.RoomMain.GetColor(mColorName)
             End If
         Next
         If ComboBoxColor.Items.Count > 0 Then
@@ -76,6 +77,12 @@ Public Class FormColor
 
     Private Sub ButtonChange_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonChange.Click
         If mSelectIndex > -1 Then
+            ' A name that another colour holds is refused, since LoadColor cannot read a name twice.
+            Dim i As Integer = ComboBoxColor.Items.IndexOf(ComboBoxColor.Text)
+            If i > -1 And i <> mSelectIndex Then
+                MsgBox("同じ名称は使用出来ません。")
+                Exit Sub
+            End If
             mColor(mSelectIndex) = RGB(PictureBoxColor.BackColor.R, PictureBoxColor.BackColor.G, PictureBoxColor.BackColor.B)
             ComboBoxColor.Items(mSelectIndex) = ComboBoxColor.Text
         End If

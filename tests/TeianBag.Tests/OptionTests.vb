@@ -18,15 +18,21 @@ Public Class OptionTests
                 Answer(AddressOf f.ButtonColor.PerformClick, Sub(d) d.Close())
                 Assert.Equal("ベージュ", g(3, row).Value)
 
+                Dim seen As New List(Of String)
                 Answer(AddressOf f.ButtonColor.PerformClick,
                        Sub(d)
                            Dim c = CType(d, FormColor)
+                           ' ブラウン typed over ベージュ (typing leaves the selection as it is) is refused.
+                           c.ComboBoxColor.SelectedIndex = 1
+                           GetType(ComboBox).GetField("textbox_ctrl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(c.ComboBoxColor).Text = "ブラウン"
+                           c.ButtonChange.PerformClick()
                            c.ComboBoxColor.Text = "レッド"
                            c.PictureBoxColor.BackColor = Color.FromArgb(255, 0, 0)
                            c.ButtonAdd.PerformClick()
                            c.ButtonEnd.PerformClick()
-                       End Sub)
-                Assert.Contains("レッド,255,0,0", IO.File.ReadAllText(pFilePathColorDat, Text.Encoding.GetEncoding("shift_jis")))
+                       End Sub, Reply(DialogResult.OK, seen))
+                Assert.Equal({"同じ名称は使用出来ません。"}, seen)
+                Assert.Contains("ベージュ,250,191,143" & vbCrLf & "ミディアム,191,191,191" & vbCrLf & "レッド,255,0,0", IO.File.ReadAllText(pFilePathColorDat, Text.Encoding.GetEncoding("shift_jis")))
                 Buttons(f)(4).PerformClick()
                 CellClick(f, 3, row)
                 Assert.Equal({"レッド", Color.Red.ToArgb().ToString()}, {g(3, row).Value, g(3, row).Style.BackColor.ToArgb().ToString()})
@@ -44,6 +50,12 @@ Public Class OptionTests
                 Assert.Equal(Color.FromArgb(11, 0, 0).ToArgb(), Buttons(f)(11).BackColor.ToArgb())
                 Answer(AddressOf f.ButtonColor.PerformClick, Sub(d) CType(d, FormColor).ButtonEnd.PerformClick())
                 Assert.Equal(lines, IO.File.ReadAllLines(pFilePathColorDat))
+
+                ' A blank name is not listed, and the colours after it keep their own values.
+                IO.File.WriteAllLines(pFilePathColorDat, {"R,255,0,0", ",0,255,0", "B,0,0,255"})
+                f.RoomMain.LoadColor()
+                Answer(AddressOf f.ButtonColor.PerformClick, Sub(d) CType(d, FormColor).ButtonEnd.PerformClick())
+                Assert.Equal({"R,255,0,0", "B,0,0,255"}, IO.File.ReadAllLines(pFilePathColorDat))
             End Sub)
     End Sub
 
@@ -129,6 +141,16 @@ Public Class OptionTests
                 f.RoomMain.SetTypeID(g, 0, 2, 1)
                 Answer(AddressOf f.ButtonLoad.PerformClick, Reply(DialogResult.Yes, seen))
                 Assert.Equal({"A", "8"}, {g(4, RowOf(f, 5, 2, 1)).Value, g(4, row).Value})
+
+                ' A layer file that cannot be written is told of, and 確定 then keeps the window open.
+                seen.Clear()
+                IO.File.Delete(pFilePathBagData)
+                IO.Directory.CreateDirectory(pFilePathBagData)
+                Answer(AddressOf f.ButtonSave.PerformClick, Reply(DialogResult.OK, seen))
+                Answer(AddressOf f.ButtonEnd.PerformClick, Reply(DialogResult.OK, seen), Reply(DialogResult.OK, seen))
+                Dim failed = "保存できませんでした。ファイルを開いている場合閉じてから実行してください。"
+                Assert.Equal({failed, "設定を保存し、確定します。", failed}, seen)
+                Assert.True(f.Visible)
             End Sub)
     End Sub
 End Class
