@@ -635,7 +635,7 @@ Public Class FormBuzai
 
     Private Sub DataGridViewList_UserDeletingRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles DataGridViewList.UserDeletingRow
         Dim buf As String
-        buf = DataGridViewList.Item(0, DataGridViewList.CurrentCell.RowIndex).Value
+        buf = DataGridViewList.Item(0, e.Row.Index).Value
         If FormMain.RoomMain.CheckDelBuzaiList(DataGridViewBuzai, buf) = True Then
             MessageBox.Show("使用されている部材は削除できません")
             e.Cancel = True

@@ -438,7 +438,7 @@ Public Class FormMain
 
     Private Sub ButtonSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSave.Click
 
-        RoomMain.GetDataGridData(DataGridViewMain)
+        If Not RoomMain.GetDataGridData(DataGridViewMain) Then Exit Sub
         ' Saving moves ENDFlag from 1 to 2 only. A save made after a cancelled close lets the next
         ' close skip the prompt, while a save before any close attempt leaves the prompt in place.
         If ENDFlag = 1 Then
@@ -468,11 +468,11 @@ Public Class FormMain
 
     Private Sub ButtonEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonEnd.Click
         ' Only OK continues. The grid is saved and the cost CSV is written before ENDFlag is set
-        ' to 2.
+        ' to 2; a failed save leaves the window open.
         If MsgBox("設定を保存し、確定します。", 1, "確定確認") <> 1 Then
             Exit Sub
         End If
-        RoomMain.GetDataGridData(DataGridViewMain)
+        If Not RoomMain.GetDataGridData(DataGridViewMain) Then Exit Sub
         RoomMain.CreateGenkaCSV(pFilePathBuzaiGenka)
         ENDFlag = 2
         Me.Close()
@@ -538,7 +538,7 @@ Public Class FormMain
         FormKai.SetDefault(RoomMain.GetLayerName(TempiLayer))
         FormKai.ShowDialog(Me)
         tKaiCopy = FormKai.mKaiCopy
-        FormNew.Close()
+        FormKai.Close()
         ' A copy count of 0 or less does nothing.
         If tKaiCopy > 0 Then
             RoomMain.LayerCopy(DataGridViewMain, TempiLayer, tKaiCopy)
@@ -757,10 +757,11 @@ Public Class FormMain
         Dim tRowCount As Integer
         Dim tColumnCount As Integer
 
-        ' The old buttons are removed using the previous ButtonCount, before it is recalculated
-        ' for the new layout.
+        ' The old buttons are removed and disposed using the previous ButtonCount, before it is
+        ' recalculated for the new layout.
         For tTemp1 = 0 To ButtonCount - 1
             PanelLeft.Controls.Remove(mButtons(tTemp1))
+            mButtons(tTemp1).Dispose()
         Next
 
         If pEditMode = 0 Then

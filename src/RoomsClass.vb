@@ -132,9 +132,12 @@ Public Class RoomsClass
         tDGV.RowCount = 0
         tDGV.RowCount = LayerCount * (NodeMax + 2)
         ' For wide grids, columns are added one at a time with FillWeight 1. With the default
-        ' weight of 100 they would reach the grid's total FillWeight limit of 65535.
+        ' weight of 100 they would reach the grid's total FillWeight limit of 65535. The grid
+        ' already holds at least one column once it has rows, so columns are added from its
+        ' count, and a larger grid is cut down first.
         If LayerRoomCount + 3 > 654 Then
-            For zXX = 0 To LayerRoomCount + 1
+            If tDGV.ColumnCount > LayerRoomCount + 3 Then tDGV.ColumnCount = LayerRoomCount + 3
+            For zXX = tDGV.ColumnCount To LayerRoomCount + 2
                 tDGV.ColumnCount += 1
                 tDGV.Columns(zXX).FillWeight = 1
             Next
@@ -332,15 +335,14 @@ Public Class RoomsClass
 
 
     ''' <summary>
-    ''' Saves the rooms to the layer file, then the type files through TypeFileSave.
+    ''' Saves the rooms to the layer file, then the type files through TypeFileSave. False when a
+    ''' runtime error stopped the save, after a message.
     ''' </summary>
-    Public Sub GetDataGridData(ByVal tDGV As DataGridView)
-        ' Any runtime error continues with the next statement, so a failure neither stops the save
-        ' nor shows a message.
-        On Error Resume Next
+    Public Function GetDataGridData(ByVal tDGV As DataGridView) As Boolean
+        On Error GoTo Err_Renamed
         ' Nothing is written when there are no layers or no rooms.
         If LayerCount = 0 Or LayerRoomCount = 0 Then
-            Exit Sub
+            Return True
         End If
 
         GetDGVData(tDGV)
@@ -400,9 +402,12 @@ Public Class RoomsClass
 
         TypeFileSave()
 
-        Exit Sub
-
-    End Sub
+        Return True
+Err_Renamed:
+        If Not SW Is Nothing Then SW.Close()
+        MsgBox("保存できませんでした。ファイルを開いている場合閉じてから実行してください。", MsgBoxStyle.OkOnly, "保存")
+        Return False
+    End Function
     ''' <summary>
     ''' Writes the reference file and the type file, then regenerates the temporary material file
     ''' that CreateBuzaiList reads.
@@ -678,11 +683,12 @@ Err_Renamed:
         Dim zBuzaiCount, zNo, zTypeIndex As Integer
         Dim zID, zIndex As Integer
         Dim zGroupNo As Integer
+        Dim SR2, SR3 As System.IO.StreamReader
 
 
         If Dir(pFilePathTypeReference, FileAttribute.Normal) <> "" Then
             Dim zK_Count As Decimal
-            Dim SR2 As New System.IO.StreamReader(pFilePathTypeReference, System.Text.Encoding.GetEncoding(932))
+            SR2 = New System.IO.StreamReader(pFilePathTypeReference, System.Text.Encoding.GetEncoding(932))
             tLine = SR2.ReadLine
             tCSV = Split(tLine, ",")
             zK_Count = CDec(tCSV(0))
@@ -756,7 +762,7 @@ Err_Renamed:
 
             ' Without a reference file the layout is rebuilt from the layer file header: nine
             ' groups, with group 0 getting one extra node for the colour row.
-            Dim SR3 As New System.IO.StreamReader(pFilePathBagData, System.Text.Encoding.GetEncoding(932))
+            SR3 = New System.IO.StreamReader(pFilePathBagData, System.Text.Encoding.GetEncoding(932))
             Dim tNodeCount, zSan As Integer
 
             tLine = SR3.ReadLine
@@ -931,6 +937,9 @@ Err_Renamed:
         Exit Sub
 Err_Renamed:
         If zAuto = True Then SR.Close()
+        ' The reference and layer files are let go of as well.
+        If Not SR2 Is Nothing Then SR2.Close()
+        If Not SR3 Is Nothing Then SR3.Close()
         MsgBox("部屋タイプファイルが不正です。ファイルを開いている場合閉じてから実行してください。", MsgBoxStyle.OkOnly, "読込")
         Exit Sub
 
@@ -1081,11 +1090,11 @@ Err_Renamed:
 
         Dim zXX, zNextLevel As Integer
 
-        ' An empty tLevel advances one level, and after the last level the Mod below wraps back to
-        ' 0. Otherwise tLevel may be a Name2 or the level number as text. No match gives level 0,
-        ' and the last match wins.
+        ' An empty tLevel advances one level, and after the last level wraps back to 0, which
+        ' counts as leaving the last level below. Otherwise tLevel may be a Name2 or the level
+        ' number as text. No match gives level 0, and the last match wins.
         If tLevel = "" Then
-            zNextLevel = LayerMain(zLayer).Rooms(tCol - 3).Main(zGroup).StateLevel + 1
+            zNextLevel = (LayerMain(zLayer).Rooms(tCol - 3).Main(zGroup).StateLevel + 1) Mod StateCount
         Else
             zNextLevel = 0
             For zXX = 0 To StateCount - 1
@@ -1953,6 +1962,10 @@ Err_Renamed:
                 ' empty name.
                 If zCSV.Length > 7 Then
                     If zCSV(1) <> "" Then
+                        If AllBuzaiCount > AllBuzaiLimit Then
+                            AllBuzaiLimit = AllBuzaiLimit + 100
+                            ReDim Preserve AllBuzai(AllBuzaiLimit)
+                        End If
                         AllBuzai(AllBuzaiCount).BuiID = zCSV(0)
                         AllBuzai(AllBuzaiCount).Name = zCSV(1)
                         AllBuzai(AllBuzaiCount).Tani = zCSV(2)
@@ -2138,7 +2151,7 @@ Err_Renamed:
 
         StateMain(4).Color = RGB(211, 211, 211)
 
-        StateMain(4).Level = 5
+        StateMain(5).Level = 5
         StateMain(5).Name = "検査完了"
         StateMain(5).Name2 = "検査完了"
         StateMain(5).Color = RGB(255, 222, 173)
@@ -2194,17 +2207,21 @@ Err_Renamed:
             Dim tLine As String
             Dim zCSV() As String
             zZZ = 1
-            Do While SR.Peek() > -1
+            Try
+                Do While SR.Peek() > -1
 
-                tLine = SR.ReadLine
-                zCSV = Split(tLine, ",")
+                    tLine = SR.ReadLine
+                    zCSV = Split(tLine, ",")
 
-                ' Hashtable.Add throws on a duplicate name, which ends the load.
-                htColor.Add(zCSV(0), zZZ & "," & RGB(zCSV(1), zCSV(2), zCSV(3)))
+                    ' Hashtable.Add throws on a duplicate name, which ends the load.
+                    htColor.Add(zCSV(0), zZZ & "," & RGB(zCSV(1), zCSV(2), zCSV(3)))
 
-                zZZ = zZZ + 1
-            Loop
-            SR.Close()
+                    zZZ = zZZ + 1
+                Loop
+            Finally
+                ' The file is let go of even when a line ends the load.
+                SR.Close()
+            End Try
 
         End If
     End Sub

@@ -74,10 +74,15 @@ Public Class BuzaiTests
                            list.Rows(board).Selected = True
                            Raise(list, "OnKeyDown", New KeyEventArgs(Keys.Delete))
                            Assert.Equal("合板2", list(0, board).Value)
+                           ' .NET asks through UserDeletingRow about the row being deleted, wherever the current cell is.
+                           list.CurrentCell = list(0, board + 1)
+                           Dim deleting As New DataGridViewRowCancelEventArgs(list.Rows(board))
+                           Raise(list, "OnUserDeletingRow", deleting)
+                           Assert.True(deleting.Cancel)
                            b.ButtonEnd.PerformClick()
                        End Sub, AddMaterial("合板", "1200", "1.5"), AddMaterial("石膏ボード", "900", "1"),
-                       Reply(DialogResult.OK, seen), Reply(DialogResult.OK, seen), Reply(DialogResult.OK, seen), Reply(DialogResult.OK, seen), Reply(DialogResult.Yes, seen))
-                Assert.Equal({"部材名を入力してください", "部材名が重複しています", "原価を入力してください", "使用されている部材は削除できません", "変更を反映しますか？"}, seen)
+                       Reply(DialogResult.OK, seen), Reply(DialogResult.OK, seen), Reply(DialogResult.OK, seen), Reply(DialogResult.OK, seen), Reply(DialogResult.OK, seen), Reply(DialogResult.Yes, seen))
+                Assert.Equal({"部材名を入力してください", "部材名が重複しています", "原価を入力してください", "使用されている部材は削除できません", "使用されている部材は削除できません", "変更を反映しますか？"}, seen)
                 Assert.Contains(",合板2,6,本,1300,営業企画部,1,", IO.File.ReadAllText(pFilePathBagType, ShiftJis))
 
                 ' A line deleted from the type's grid counts as a change.
@@ -89,6 +94,15 @@ Public Class BuzaiTests
                            b.ButtonEnd.PerformClick()
                        End Sub, Reply(DialogResult.Yes, seen))
                 Assert.DoesNotContain(",合板2,", IO.File.ReadAllText(pFilePathBagType, ShiftJis))
+
+                ' A material list of more than 1001 lines, as a load reads it, is listed whole.
+                IO.File.WriteAllLines(pFilePathBuzaiTmp, {"材料費"}.Concat(Enumerable.Range(1, 1002).Select(Function(i) "1,M" & i & ",枚,1,0,営業企画部,100,0,1,0,3,100,")), ShiftJis)
+                f.RoomMain.CreateBuzaiList()
+                Answer(AddressOf f.ButtonBuzai.PerformClick,
+                       Sub(d)
+                           Assert.Equal(1002, CType(d, FormBuzai).DataGridViewList.RowCount)
+                           CType(d, FormBuzai).ButtonEnd.PerformClick()
+                       End Sub)
             End Sub)
     End Sub
 

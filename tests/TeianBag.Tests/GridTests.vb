@@ -48,6 +48,11 @@ Public Class GridTests
                 ' Group 0 now has five nodes, so group 1 starts at offset 8: 面積, オプション, 備考.
                 Assert.Equal({"A", "7", "備考"}, {g(4, RowOf(f, 4, 1, 1)).Value, g(4, RowOf(f, 4, 1, 8)).Value, g(2, RowOf(f, 4, 1, 10)).Value})
                 Assert.Contains("備考", f.ComboBoxEditMode.Items.Cast(Of String)())
+
+                ' A wide grid, past 651 rooms, has a column per room beside the three fixed ones.
+                NewGrid(f, 700)
+                NewGrid(f, 660)
+                Assert.Equal(663, g.ColumnCount)
             End Sub)
     End Sub
 

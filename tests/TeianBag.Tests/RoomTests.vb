@@ -22,6 +22,9 @@ Public Class RoomTests
                 CellClick(f, 3, TypeRow(f, 0, 2))
                 Assert.Equal({"-", ""}, {g(3, TypeRow(f, 0)).Value, g(3, TypeRow(f, 0, 2)).Value})
                 Assert.Equal(SystemColors.AppWorkspace, g(3, TypeRow(f, 0, 2)).Style.BackColor)
+                ' The buttons of a page are let go of when the panel is rebuilt.
+                ChooseMode(f, "編集")
+                Assert.True(b.All(Function(x) x.IsDisposed))
             End Sub)
     End Sub
 
@@ -127,6 +130,11 @@ Public Class RoomTests
                 f.RoomMain.SetTypeID(g, 0, 0, 0)
                 Answer(AddressOf f.ButtonLoad.PerformClick, Reply(DialogResult.Yes, seen))
                 Assert.Equal("検査完了", g(3, state).Value)
+
+                ' Advancing past the last state leaves it too: it asks, and the date is cleared.
+                Answer(Sub() f.RoomMain.StateClick(g, 3, state, ""), Reply(DialogResult.Yes, seen))
+                Assert.Equal("この項目は完了しています、変更を行いますか？", seen.Last())
+                Assert.Equal({"", ""}, {g(3, state).Value, g(3, state - 1).Value})
             End Sub)
     End Sub
 
