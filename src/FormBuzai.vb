@@ -454,12 +454,27 @@ Public Class FormBuzai
         Next
     End Sub
 
+    ''' <summary>
+    ''' Writes tValue into column tColumn of the type's lines of the edited material.
+    ''' DataGridViewBuzai rows are matched on the old key in their columns 0, 3 and 5, and only rows
+    ''' of the current part are updated.
+    ''' </summary>
+    Private Sub SetBuzaiValue(ByVal tColumn As Integer, ByVal tValue As Object)
+        Dim Count As Integer
+        For Count = 0 To DataGridViewBuzai.RowCount - 1
+            If DataGridViewBuzai(0, Count).Visible And mChangeBuzaiName = DataGridViewBuzai(0, Count).Value And _
+               mChangeBuzaiShiire = DataGridViewBuzai(3, Count).Value And _
+               mChangeBuzaiKamoku = DataGridViewBuzai(5, Count).Value Then
+                DataGridViewBuzai(tColumn, Count).Value = tValue
+            End If
+        Next
+    End Sub
+
     Private Sub DataGridView1_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridViewList.CellEndEdit
 
         Dim dgv As DataGridView
         Dim targetRow As DataGridViewRow
         Dim tagerRow2 As DataGridViewRow
-        Dim Count As Integer
 
         dgv = DataGridViewList
         targetRow = dgv.Rows(e.RowIndex)
@@ -490,15 +505,7 @@ Public Class FormBuzai
                 Next
 
                 'DataGridViewBuzai更新
-                For Count = 0 To DataGridViewBuzai.RowCount - 1
-                    ' DataGridViewBuzai rows are matched on the old key in their columns 0, 3 and
-                    ' 5, and only rows of the current part are updated.
-                    If DataGridViewBuzai(0, Count).Visible And mChangeBuzaiName = DataGridViewBuzai(0, Count).Value And _
-                       mChangeBuzaiShiire = DataGridViewBuzai(3, Count).Value And _
-                       mChangeBuzaiKamoku = DataGridViewBuzai(5, Count).Value Then
-                        DataGridViewBuzai(0, Count).Value = DataGridViewList(e.ColumnIndex, e.RowIndex).Value
-                    End If
-                Next
+                SetBuzaiValue(0, DataGridViewList(e.ColumnIndex, e.RowIndex).Value)
 
             Case 1  '単位変更
 
@@ -506,13 +513,7 @@ Public Class FormBuzai
                 If mChangeBuzaiTani = DataGridViewList(e.ColumnIndex, e.RowIndex).Value Then Exit Sub
 
                 'DataGridViewBuzai更新
-                For Count = 0 To DataGridViewBuzai.RowCount - 1
-                    If DataGridViewBuzai(0, Count).Visible And mChangeBuzaiName = DataGridViewBuzai(0, Count).Value And _
-                       mChangeBuzaiShiire = DataGridViewBuzai(3, Count).Value And _
-                       mChangeBuzaiKamoku = DataGridViewBuzai(5, Count).Value Then
-                        DataGridViewBuzai(2, Count).Value = DataGridViewList(e.ColumnIndex, e.RowIndex).Value
-                    End If
-                Next
+                SetBuzaiValue(2, DataGridViewList(e.ColumnIndex, e.RowIndex).Value)
 
             Case 2  '仕入先変更
 
@@ -531,13 +532,7 @@ Public Class FormBuzai
                 Next
 
                 'DataGridViewBuzai更新
-                For Count = 0 To DataGridViewBuzai.RowCount - 1
-                    If DataGridViewBuzai(0, Count).Visible And mChangeBuzaiName = DataGridViewBuzai(0, Count).Value And _
-                       mChangeBuzaiShiire = DataGridViewBuzai(3, Count).Value And _
-                       mChangeBuzaiKamoku = DataGridViewBuzai(5, Count).Value Then
-                        DataGridViewBuzai(3, Count).Value = DataGridViewList(e.ColumnIndex, e.RowIndex).Value
-                    End If
-                Next
+                SetBuzaiValue(3, DataGridViewList(e.ColumnIndex, e.RowIndex).Value)
 
             Case 4
 
@@ -552,13 +547,7 @@ Public Class FormBuzai
                 If mChangeBuzaiTanka = DataGridViewList(e.ColumnIndex, e.RowIndex).Value Then Exit Sub
 
                 'DataGridViewBuzai更新
-                For Count = 0 To DataGridViewBuzai.RowCount - 1
-                    If DataGridViewBuzai(0, Count).Visible And mChangeBuzaiName = DataGridViewBuzai(0, Count).Value And _
-                       mChangeBuzaiShiire = DataGridViewBuzai(3, Count).Value And _
-                       mChangeBuzaiKamoku = DataGridViewBuzai(5, Count).Value Then
-                        DataGridViewBuzai(4, Count).Value = DataGridViewList(e.ColumnIndex, e.RowIndex).Value
-                    End If
-                Next
+                SetBuzaiValue(4, DataGridViewList(e.ColumnIndex, e.RowIndex).Value)
 
             Case 8
 
@@ -578,13 +567,7 @@ Public Class FormBuzai
                 Next
 
                 'DataGridViewBuzai更新
-                For Count = 0 To DataGridViewBuzai.RowCount - 1
-                    If DataGridViewBuzai(0, Count).Visible And mChangeBuzaiName = DataGridViewBuzai(0, Count).Value And _
-                       mChangeBuzaiShiire = DataGridViewBuzai(3, Count).Value And _
-                       mChangeBuzaiKamoku = DataGridViewBuzai(5, Count).Value Then
-                        DataGridViewBuzai(5, Count).Value = DataGridViewList(e.ColumnIndex, e.RowIndex).Value
-                    End If
-                Next
+                SetBuzaiValue(5, DataGridViewList(e.ColumnIndex, e.RowIndex).Value)
 
             ' Edits to other columns are not propagated anywhere.
             Case Else
