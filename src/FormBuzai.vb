@@ -1,9 +1,9 @@
 Public Class FormBuzai
 
     Private ComboStr(,) As String
-    Private CmoboCount As Integer
+    Private ComboCount As Integer
     Private mTypeID As Integer
-    Private mChengeFlag As Boolean
+    Private mChangeFlag As Boolean
     Private mChangeBuzaiName As String
     Private mChangeBuzaiTani As String
     Private mChangeBuzaiShiire As String
@@ -150,15 +150,15 @@ Public Class FormBuzai
         ' ShowDataGridViewBugakari shows no rows for them.
         ReDim mBugakari(mBugakariLimit)
 
-        mChengeFlag = False
+        mChangeFlag = False
 
         'タイプコンボボックスセット
         ReDim ComboStr(0, 0)
-        CmoboCount = FormMain.RoomMain.GetTypeCombo(ComboStr)
+        ComboCount = FormMain.RoomMain.GetTypeCombo(ComboStr)
         ComboBoxType.Items.Clear()
         ' Row 0 of ComboStr is not listed. Column 1 holds the display name and column 0 is read as
         ' the type ID.
-        For count = 1 To CmoboCount
+        For count = 1 To ComboCount
             ComboBoxType.Items.Add(ComboStr(count, 1))
         Next
         ComboBoxType.SelectedIndex = -1
@@ -177,7 +177,7 @@ Public Class FormBuzai
 
     Private Sub ComboBoxType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxType.SelectedIndexChanged
         If ComboBoxType.SelectedIndex = -1 Then Exit Sub
-        If mChengeFlag = True Then
+        If mChangeFlag = True Then
             If MsgBoxResult.Ok = MsgBox("変更を反映しますか？", MsgBoxStyle.OkCancel, "保存確認") Then
                 FormMain.RoomMain.GetTypeBuzai(DataGridViewBuzai, mTypeID)
             End If
@@ -187,7 +187,7 @@ Public Class FormBuzai
         FormMain.RoomMain.SetTypeBuzai(DataGridViewBuzai, mTypeID)
         ChangeReference()
         BuiShow()
-        mChengeFlag = False
+        mChangeFlag = False
     End Sub
 
     Private Sub ChangeReference()
@@ -273,7 +273,7 @@ Public Class FormBuzai
     End Sub
 
     Private Sub ButtonEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonEnd.Click
-        If mChengeFlag = True Then
+        If mChangeFlag = True Then
             If MsgBoxResult.Yes = MsgBox("変更を反映しますか？", MsgBoxStyle.YesNo, "保存確認") Then
                 FormMain.RoomMain.GetTypeBuzai(DataGridViewBuzai, mTypeID)
             End If
@@ -286,16 +286,16 @@ Public Class FormBuzai
     End Sub
 
     Private Sub DataGridViewBuzai_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridViewBuzai.CellEndEdit
-        mChengeFlag = True
+        mChangeFlag = True
     End Sub
 
-    Private Sub DataGridViewBuzai1_UserDeletingRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles DataGridViewBuzai.UserDeletingRow
-        mChengeFlag = True
+    Private Sub DataGridViewBuzai_UserDeletingRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles DataGridViewBuzai.UserDeletingRow
+        mChangeFlag = True
     End Sub
 
     Private Sub DataGridViewBuzai_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridViewBuzai.KeyDown
         ' Mono deletes the selected rows on Delete without raising UserDeletingRow.
-        If e.KeyCode = Keys.Delete Then mChengeFlag = True
+        If e.KeyCode = Keys.Delete Then mChangeFlag = True
     End Sub
 
     Private Sub ComboBoxBugakari_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxBugakari.SelectedIndexChanged
@@ -416,12 +416,12 @@ Public Class FormBuzai
             End If
         Next
         ' The changed flag is set even when no row was added or updated.
-        mChengeFlag = True
+        mChangeFlag = True
     End Sub
 
     Private Sub ButtonSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSave.Click
         FormMain.RoomMain.GetTypeBuzai(DataGridViewBuzai, mTypeID)
-        mChengeFlag = False
+        mChangeFlag = False
     End Sub
 
     ''' <summary>
@@ -436,7 +436,7 @@ Public Class FormBuzai
             Dim tValue As Object = tCombo.SelectedValue
             DataGridViewList.CancelEdit()
             DataGridViewList(e.ColumnIndex, e.RowIndex).Value = tValue
-            DataGridView1_CellEndEdit(sender, New DataGridViewCellEventArgs(e.ColumnIndex, e.RowIndex))
+            DataGridViewList_CellEndEdit(sender, New DataGridViewCellEventArgs(e.ColumnIndex, e.RowIndex))
         End If
     End Sub
 
@@ -470,11 +470,11 @@ Public Class FormBuzai
         Next
     End Sub
 
-    Private Sub DataGridView1_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridViewList.CellEndEdit
+    Private Sub DataGridViewList_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridViewList.CellEndEdit
 
         Dim dgv As DataGridView
         Dim targetRow As DataGridViewRow
-        Dim tagerRow2 As DataGridViewRow
+        Dim otherRow As DataGridViewRow
 
         dgv = DataGridViewList
         targetRow = dgv.Rows(e.RowIndex)
@@ -490,13 +490,13 @@ Public Class FormBuzai
                 End If
 
                 '部材名重複confirm
-                For Each tagerRow2 In dgv.Rows
-                    If Not tagerRow2.IsNewRow Then
+                For Each otherRow In dgv.Rows
+                    If Not otherRow.IsNewRow Then
                         ' An item's key is its name, supplier and category (columns 0, 2 and 8).
                         ' Only visible rows are compared, so the same key may exist under another
                         ' part.
-                        If targetRow.Index <> tagerRow2.Index AndAlso (tagerRow2.Cells(0).Visible And tagerRow2.Cells(0).Value.ToString() = targetRow.Cells(0).Value.ToString() And _
-                           tagerRow2.Cells(2).Value.ToString() = targetRow.Cells(2).Value.ToString() And tagerRow2.Cells(8).Value.ToString() = targetRow.Cells(8).Value.ToString()) Then
+                        If targetRow.Index <> otherRow.Index AndAlso (otherRow.Cells(0).Visible And otherRow.Cells(0).Value.ToString() = targetRow.Cells(0).Value.ToString() And _
+                           otherRow.Cells(2).Value.ToString() = targetRow.Cells(2).Value.ToString() And otherRow.Cells(8).Value.ToString() = targetRow.Cells(8).Value.ToString()) Then
                             MessageBox.Show("部材名が重複しています")
                             targetRow.Cells(0).Value = mChangeBuzaiName
                             Exit Sub
@@ -520,10 +520,10 @@ Public Class FormBuzai
                 If mChangeBuzaiShiire = DataGridViewList(e.ColumnIndex, e.RowIndex).Value Then Exit Sub
 
                 '重複confirm
-                For Each tagerRow2 In dgv.Rows
-                    If Not tagerRow2.IsNewRow Then
-                        If targetRow.Index <> tagerRow2.Index AndAlso (tagerRow2.Cells(0).Visible And tagerRow2.Cells(0).Value.ToString() = targetRow.Cells(0).Value.ToString() And _
-                           tagerRow2.Cells(2).Value.ToString() = targetRow.Cells(2).Value.ToString() And tagerRow2.Cells(8).Value.ToString() = targetRow.Cells(8).Value.ToString()) Then
+                For Each otherRow In dgv.Rows
+                    If Not otherRow.IsNewRow Then
+                        If targetRow.Index <> otherRow.Index AndAlso (otherRow.Cells(0).Visible And otherRow.Cells(0).Value.ToString() = targetRow.Cells(0).Value.ToString() And _
+                           otherRow.Cells(2).Value.ToString() = targetRow.Cells(2).Value.ToString() And otherRow.Cells(8).Value.ToString() = targetRow.Cells(8).Value.ToString()) Then
                             MessageBox.Show("部材名が重複しています")
                             targetRow.Cells(2).Value = mChangeBuzaiShiire
                             Exit Sub
@@ -553,10 +553,10 @@ Public Class FormBuzai
 
                 If mChangeBuzaiKamoku = DataGridViewList(e.ColumnIndex, e.RowIndex).Value Then Exit Sub
                 '重複confirm
-                For Each tagerRow2 In dgv.Rows
-                    If Not tagerRow2.IsNewRow Then
-                        If targetRow.Index <> tagerRow2.Index AndAlso (tagerRow2.Cells(0).Visible And tagerRow2.Cells(0).Value.ToString() = targetRow.Cells(0).Value.ToString() And _
-                           tagerRow2.Cells(2).Value.ToString() = targetRow.Cells(2).Value.ToString() And tagerRow2.Cells(8).Value.ToString() = targetRow.Cells(8).Value.ToString()) Then
+                For Each otherRow In dgv.Rows
+                    If Not otherRow.IsNewRow Then
+                        If targetRow.Index <> otherRow.Index AndAlso (otherRow.Cells(0).Visible And otherRow.Cells(0).Value.ToString() = targetRow.Cells(0).Value.ToString() And _
+                           otherRow.Cells(2).Value.ToString() = targetRow.Cells(2).Value.ToString() And otherRow.Cells(8).Value.ToString() = targetRow.Cells(8).Value.ToString()) Then
                             MessageBox.Show("部材名が重複しています")
                             ' Column 8 is bound to Integer values, so the saved string is
                             ' converted back before it is restored.

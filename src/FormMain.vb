@@ -509,7 +509,7 @@ Public Class FormMain
 
         tHitRoomMax = RoomMain.GetLayer(HitCellRow)
         RoomMain.SelectRoom(DataGridViewMain, HitCellCol, HitCellRow)
-        FormTypeChage.setDefalt(DataGridViewMain, 0, tHitRoomMax, HitCellCol - 3)
+        FormTypeChage.SetDefault(DataGridViewMain, 0, tHitRoomMax, HitCellCol - 3)
         FormTypeChage.ShowDialog(Me)
         DataGridViewMain.ClearSelection()
     End Sub
@@ -522,7 +522,7 @@ Public Class FormMain
         tNumber = 0
         DataGridViewMain.ClearSelection()
         RoomMain.SelectRoom(DataGridViewMain, 3, HitCellRow)
-        FormTypeChage.setDefalt(DataGridViewMain, 1, HitCellRow, tNumber)
+        FormTypeChage.SetDefault(DataGridViewMain, 1, HitCellRow, tNumber)
         FormTypeChage.ShowDialog(Me)
     End Sub
 
@@ -972,7 +972,7 @@ Public Class FormMain
                     mButtons(tCurrentCount).Location = New System.Drawing.Point((j - 1) * 105 + 5, (i - 1) * (tHeight + 5) + 72)
                     mButtons(tCurrentCount).TextAlign = ContentAlignment.MiddleCenter
                     mButtons(tCurrentCount).Visible = True
-                    AddHandler mButtons(tCurrentCount).Click, AddressOf testButtons_Click
+                    AddHandler mButtons(tCurrentCount).Click, AddressOf SelectButton_Click
 
                 End If
 
@@ -1005,7 +1005,7 @@ Public Class FormMain
 
     End Sub
 
-    Private Sub testButtons_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub SelectButton_Click(sender As System.Object, e As System.EventArgs)
         ' Only positions are changed here, because all buttons on a page share the size the frame
         ' was built from.
         Me.SelectTypeIndex = CInt(CType(sender, Button).Tag)
@@ -1277,7 +1277,7 @@ Public Class FormMain
         tHitRoomMax = RoomMain.GetLayer(HitCellRow)
         ' The right move passes -1 and the left move passes 1, each with the room index taken as
         ' the column minus 3.
-        RoomMain.MoovRoom(DataGridViewMain, -1, tHitRoomMax, HitCellCol - 3)
+        RoomMain.MoveRoom(DataGridViewMain, -1, tHitRoomMax, HitCellCol - 3)
 
     End Sub
 
@@ -1286,7 +1286,7 @@ Public Class FormMain
         Dim tHitRoomMax As Integer
 
         tHitRoomMax = RoomMain.GetLayer(HitCellRow)
-        RoomMain.MoovRoom(DataGridViewMain, 1, tHitRoomMax, HitCellCol - 3)
+        RoomMain.MoveRoom(DataGridViewMain, 1, tHitRoomMax, HitCellCol - 3)
 
     End Sub
 

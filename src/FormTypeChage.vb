@@ -10,7 +10,7 @@ Public Class FormTypeChage
     ''' tMode 0 is one room: floor tLayerOrRow, room tRoom. tMode 1 is every room of the floor that
     ''' holds grid row tLayerOrRow, from room tRoom on.
     ''' </summary>
-    Public Sub setDefalt(ByVal tDGV As DataGridView, ByVal tMode As Integer, ByVal tLayerOrRow As Integer, ByVal tRoom As Integer)
+    Public Sub SetDefault(ByVal tDGV As DataGridView, ByVal tMode As Integer, ByVal tLayerOrRow As Integer, ByVal tRoom As Integer)
         mDGV = tDGV
         mMode = tMode
         mRoom = tRoom

@@ -1595,18 +1595,18 @@ Err_Renamed:
 
     End Function
     ''' <summary>
-    ''' tGropuID is 0-based. Returns "" when the type is missing or tIndex is past the group's
+    ''' tGroupID is 0-based. Returns "" when the type is missing or tIndex is past the group's
     ''' nodes.
     ''' </summary>
-    Public Function GetTypeData(ByVal tID As Integer, ByVal tGropuID As Integer, ByVal tIndex As Integer) As String
+    Public Function GetTypeData(ByVal tID As Integer, ByVal tGroupID As Integer, ByVal tIndex As Integer) As String
         Dim zYY As Integer
         GetTypeData = "" 'ERROR
 
         For zYY = 0 To TypeCount - 1
             If TypeMain(zYY).TypeID = tID Then
-                If tIndex < GroupMain(tGropuID).NodeCount Then
+                If tIndex < GroupMain(tGroupID).NodeCount Then
 
-                    GetTypeData = TypeMain(zYY).Main(tGropuID).Value(tIndex)
+                    GetTypeData = TypeMain(zYY).Main(tGroupID).Value(tIndex)
                 End If
                 Exit Function
             End If
@@ -2161,14 +2161,14 @@ Err_Renamed:
             AddHandler tContextMenuStripGrid.Items.Add(StateMain(zXX).Name2).Click, AddressOf FormMain.StateLevel
         Next
     End Sub
-    Public Function GetStateName2(ByVal tLecel As Integer) As String
-        GetStateName2 = StateMain(tLecel).Name2
+    Public Function GetStateName2(ByVal tLevel As Integer) As String
+        GetStateName2 = StateMain(tLevel).Name2
     End Function
     Public Function GetStateCount() As Integer
         GetStateCount = StateCount
     End Function
-    Public Function GetStateColor(ByVal tLecel As Integer) As Integer
-        GetStateColor = StateMain(tLecel).Color
+    Public Function GetStateColor(ByVal tLevel As Integer) As Integer
+        GetStateColor = StateMain(tLevel).Color
     End Function
     ''' <summary>
     ''' Each colour name maps to its position and its OLE value, separated by a comma. Example:
@@ -2225,7 +2225,7 @@ Err_Renamed:
 
         End If
     End Sub
-    Public Sub ClerColor()
+    Public Sub ClearColor()
         htColor.Clear()
     End Sub
     Public Function GetColor(ByVal tColorName As String) As Long
@@ -2453,7 +2453,7 @@ Err_Renamed:
 
         Next
     End Sub
-    Public Sub ChangeBuzaiTnaka(ByVal tName As String, ByVal tTanka As String)
+    Public Sub ChangeBuzaiTanka(ByVal tName As String, ByVal tTanka As String)
         If IsNumeric(tTanka) = False Then Exit Sub
         Dim zXX, zYY As Integer
 
@@ -2509,11 +2509,11 @@ Err_Renamed:
             End If
         Next
     End Sub
-    Public Sub CghengeShiire(ByVal tMotName As String, ByVal tChangeName As String)
+    Public Sub ChangeShiire(ByVal tMotoName As String, ByVal tChangeName As String)
         Dim zXX, zYY As Integer
         For zXX = 0 To TypeCount - 1
             For zYY = 0 To TypeMain(zXX).BuzaiCount - 1
-                If tMotName = TypeMain(zXX).Buzai(zYY).Shiire Then
+                If tMotoName = TypeMain(zXX).Buzai(zYY).Shiire Then
                     TypeMain(zXX).Buzai(zYY).Shiire = tChangeName
                 End If
             Next
@@ -2536,7 +2536,7 @@ Err_Renamed:
     Public Sub SetSyugouFlag(ByVal tFlag As Integer)
         SyugouFlag = tFlag
     End Sub
-    Public Sub MoovRoom(ByVal tDGV As DataGridView, ByVal tHoukou As Integer, ByVal tLayerID As Integer, ByVal tRoomID As Integer)
+    Public Sub MoveRoom(ByVal tDGV As DataGridView, ByVal tHoukou As Integer, ByVal tLayerID As Integer, ByVal tRoomID As Integer)
         Dim zXX, zYY As Integer
         Dim zSx As Integer
 
