@@ -3,13 +3,13 @@ Public Class FormAdd
     Private Sub FormAdd_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim tOwner As FormBuzai = CType(Me.Owner, FormBuzai)
         '単位、仕入先、科目は部材設定画面の一覧から選択
-        ComboBoxTani.DataSource = tOwner.dtTbl4
+        ComboBoxTani.DataSource = tOwner.dtTani
         ComboBoxTani.DisplayMember = "Display"
         ComboBoxTani.ValueMember = "Value"
-        ComboBoxShiire.DataSource = tOwner.dtTbl3
+        ComboBoxShiire.DataSource = tOwner.dtShiire
         ComboBoxShiire.DisplayMember = "Display"
         ComboBoxShiire.ValueMember = "Value"
-        ComboBoxKamoku.DataSource = tOwner.dtTbl2
+        ComboBoxKamoku.DataSource = tOwner.dtKamoku
         ComboBoxKamoku.DisplayMember = "Display"
         ComboBoxKamoku.ValueMember = "Value"
     End Sub

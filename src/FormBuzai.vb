@@ -10,9 +10,9 @@ Public Class FormBuzai
     Private mChangeBuzaiKamoku As String
     Private mChangeBuzaiTanka As String
     Private mBuiID As Integer
-    Public dtTbl2 As New DataTable
-    Public dtTbl3 As New DataTable
-    Public dtTbl4 As New DataTable
+    Public dtKamoku As New DataTable
+    Public dtShiire As New DataTable
+    Public dtTani As New DataTable
     Private mBugakari() As TypeBugakariMain
     Private mBugakariCount As Long
     Private mBugakariLimit As Long
@@ -71,30 +71,30 @@ Public Class FormBuzai
         comboColumn.ValueMember = "Value"
         comboColumn.DisplayMember = "Display"
 
-        dtTbl2.Columns.Add("Display", GetType(String))
-        dtTbl2.Columns.Add("Value", GetType(Integer))
+        dtKamoku.Columns.Add("Display", GetType(String))
+        dtKamoku.Columns.Add("Value", GetType(Integer))
         ' This table is shared by the category column of both grids. Both grids therefore hold the
         ' same Integer code, which ButtonBuzaiAdd copies across unchanged.
-        dtTbl2.Rows.Add("材料費", 0)
-        dtTbl2.Rows.Add("労務費", 1)
+        dtKamoku.Rows.Add("材料費", 0)
+        dtKamoku.Rows.Add("労務費", 1)
         'DataGridViewBuzai単価コンボボックスセット
         ColumnTankaType = New DataGridViewComboBoxColumn
         ColumnTankaType = DirectCast(DataGridViewBuzai.Columns(5), DataGridViewComboBoxColumn)
-        ColumnTankaType.DataSource = dtTbl2
+        ColumnTankaType.DataSource = dtKamoku
         ColumnTankaType.DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing
         ColumnTankaType.ValueMember = "Value"
         ColumnTankaType.DisplayMember = "Display"
         'DataGridViewList単価コンボボックスセット
         ColumnTankaType = New DataGridViewComboBoxColumn
         ColumnTankaType = DirectCast(DataGridViewList.Columns(8), DataGridViewComboBoxColumn)
-        ColumnTankaType.DataSource = dtTbl2
+        ColumnTankaType.DataSource = dtKamoku
         ColumnTankaType.DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing
         ColumnTankaType.ValueMember = "Value"
         ColumnTankaType.DisplayMember = "Display"
 
         'DataGridViewList仕入先コンボボックスセット
-        dtTbl3.Columns.Add("Display", GetType(String))
-        dtTbl3.Columns.Add("Value", GetType(String))
+        dtShiire.Columns.Add("Display", GetType(String))
+        dtShiire.Columns.Add("Value", GetType(String))
         ' The file is read as Shift_JIS, one supplier per line. If the file is missing, the
         ' supplier list starts empty.
         FilePath = Application.StartupPath & "\supplier.dat"
@@ -103,41 +103,41 @@ Public Class FormBuzai
             Dim ReadLine As String = Nothing
             Do While sr.Peek() > -1
                 ReadLine = sr.ReadLine
-                dtTbl3.Rows.Add(ReadLine, ReadLine)
+                dtShiire.Rows.Add(ReadLine, ReadLine)
             Loop
             sr.Close()
         End If
         ' The key is on the display text. Duplicate lines in supplier.dat make setting the key
         ' fail, and adding an existing supplier name later throws ConstraintException.
-        dtTbl3.PrimaryKey = New DataColumn() {dtTbl3.Columns(0)}
+        dtShiire.PrimaryKey = New DataColumn() {dtShiire.Columns(0)}
 
         ColumnShiire = New DataGridViewComboBoxColumn
         ColumnShiire = DirectCast(DataGridViewList.Columns(2), DataGridViewComboBoxColumn)
-        ColumnShiire.DataSource = dtTbl3
+        ColumnShiire.DataSource = dtShiire
         ColumnShiire.DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing
         ColumnShiire.ValueMember = "Value"
         ColumnShiire.DisplayMember = "Display"
-        FormMain.RoomMain.SetShiireTuika(dtTbl3)
+        FormMain.RoomMain.SetShiireTuika(dtShiire)
 
         ColumnTani = New DataGridViewComboBoxColumn
         ColumnTani = DirectCast(DataGridViewList.Columns(1), DataGridViewComboBoxColumn)
-        dtTbl4.Columns.Add("Display", GetType(String))
-        dtTbl4.Columns.Add("Value", GetType(String))
-        dtTbl4.Rows.Add("本", "本")
-        dtTbl4.Rows.Add("㎡", "㎡")
-        dtTbl4.Rows.Add("ｹｰｽ", "ｹｰｽ")
-        dtTbl4.Rows.Add("個", "個")
-        dtTbl4.Rows.Add("戸", "戸")
-        dtTbl4.Rows.Add("箱", "箱")
-        dtTbl4.Rows.Add("m", "m")
-        dtTbl4.Rows.Add("mm", "mm")
-        dtTbl4.Rows.Add("式", "式")
-        dtTbl4.Rows.Add("枚", "枚")
-        dtTbl4.Rows.Add("ｾｯﾄ", "ｾｯﾄ")
-        dtTbl4.Rows.Add("kg", "kg")
-        dtTbl4.Rows.Add("ヶ所", "ヶ所")
-        dtTbl4.Rows.Add("缶", "缶")
-        ColumnTani.DataSource = dtTbl4
+        dtTani.Columns.Add("Display", GetType(String))
+        dtTani.Columns.Add("Value", GetType(String))
+        dtTani.Rows.Add("本", "本")
+        dtTani.Rows.Add("㎡", "㎡")
+        dtTani.Rows.Add("ｹｰｽ", "ｹｰｽ")
+        dtTani.Rows.Add("個", "個")
+        dtTani.Rows.Add("戸", "戸")
+        dtTani.Rows.Add("箱", "箱")
+        dtTani.Rows.Add("m", "m")
+        dtTani.Rows.Add("mm", "mm")
+        dtTani.Rows.Add("式", "式")
+        dtTani.Rows.Add("枚", "枚")
+        dtTani.Rows.Add("ｾｯﾄ", "ｾｯﾄ")
+        dtTani.Rows.Add("kg", "kg")
+        dtTani.Rows.Add("ヶ所", "ヶ所")
+        dtTani.Rows.Add("缶", "缶")
+        ColumnTani.DataSource = dtTani
         ColumnTani.DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing
         ColumnTani.ValueMember = "Value"
         ColumnTani.DisplayMember = "Display"
@@ -445,8 +445,8 @@ Public Class FormBuzai
     ''' </summary>
     Private Sub DataGridView_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles DataGridViewList.CellFormatting, DataGridViewBuzai.CellFormatting
         Dim tColumn As DataGridViewComboBoxColumn = TryCast(DirectCast(sender, DataGridView).Columns(e.ColumnIndex), DataGridViewComboBoxColumn)
-        If tColumn Is Nothing OrElse tColumn.DataSource IsNot dtTbl2 Then Exit Sub
-        For Each tRow As DataRow In dtTbl2.Rows
+        If tColumn Is Nothing OrElse tColumn.DataSource IsNot dtKamoku Then Exit Sub
+        For Each tRow As DataRow In dtKamoku.Rows
             If CStr(tRow("Value")) = CStr(e.Value) Then
                 e.Value = tRow("Display")
                 e.FormattingApplied = True
@@ -700,7 +700,7 @@ Public Class FormBuzai
         Dim Fm As New FormShiire
         Fm.Owner = Me
         If DialogResult.OK = Fm.ShowDialog(Me) Then
-            FormMain.RoomMain.SetShiireTuika(dtTbl3)
+            FormMain.RoomMain.SetShiireTuika(dtShiire)
         End If
         Fm.Dispose()
     End Sub

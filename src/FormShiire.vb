@@ -1,7 +1,7 @@
 Public Class FormShiire
 
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
-        Dim tTable As DataTable = CType(Me.Owner, FormBuzai).dtTbl3
+        Dim tTable As DataTable = CType(Me.Owner, FormBuzai).dtShiire
 
         If TextBoxShiire.Text = "" Then
             MsgBox("仕入先名を入力してください")

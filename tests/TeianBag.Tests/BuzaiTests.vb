@@ -153,7 +153,7 @@ Public Class BuzaiTests
                        Sub(d)
                            Dim b = CType(d, FormBuzai)
                            Assert.Equal("合板", b.DataGridViewList(0, b.DataGridViewList.RowCount - 1).Value)
-                           Assert.True(b.dtTbl3.Rows.Contains("山田建材"))
+                           Assert.True(b.dtShiire.Rows.Contains("山田建材"))
                            b.ButtonNewBuzai.PerformClick()
                            b.ButtonEnd.PerformClick()
                        End Sub,
