@@ -47,8 +47,8 @@ Public Class FormBuzai
         ComboBoxBui.Items.Clear()
         FormMain.RoomMain.GetTypeHide(isHide)
         ' Only parts whose flag is True and whose name is not empty are listed. Combo indices
-        ' therefore do not follow part numbers, which is why the handler at 1225 looks the ID up
-        ' by name.
+        ' therefore do not follow part numbers, which is why ComboBoxBui_SelectedIndexChanged
+        ' looks the ID up by name.
         For count = 0 To 8
             If isHide(count) = True Then
                 buf = FormMain.RoomMain.GetBuiName(count)

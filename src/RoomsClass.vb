@@ -339,7 +339,7 @@ Public Class RoomsClass
     ''' runtime error stopped the save, after a message.
     ''' </summary>
     Public Function GetDataGridData(ByVal tDGV As DataGridView) As Boolean
-        On Error GoTo Err_Renamed
+        On Error GoTo ErrorHandler
         ' Nothing is written when there are no layers or no rooms.
         If LayerCount = 0 Or LayerRoomCount = 0 Then
             Return True
@@ -403,7 +403,7 @@ Public Class RoomsClass
         TypeFileSave()
 
         Return True
-Err_Renamed:
+ErrorHandler:
         If Not SW Is Nothing Then SW.Close()
         MsgBox("保存できませんでした。ファイルを開いている場合閉じてから実行してください。", MsgBoxStyle.OkOnly, "保存")
         Return False
@@ -545,7 +545,7 @@ Err_Renamed:
     ''' GroupMain, which TypeFileLoad fills.
     ''' </summary>
     Public Sub SetDataGridData(ByVal tDGV As DataGridView, ByRef tLayerCount As Integer, ByRef tRoomCount As Integer)
-        On Error GoTo Err_Renamed:
+        On Error GoTo ErrorHandler:
 
         Dim zYY, zXX, zlineIndex, zFlag As Integer
         Dim zNodeIndex, zNN As Integer
@@ -661,7 +661,7 @@ Err_Renamed:
 
 
         Exit Sub
-Err_Renamed:
+ErrorHandler:
         SR.Close()
         MsgBox("読み込めないファイルです", MsgBoxStyle.OkOnly, "読込")
 
@@ -673,7 +673,7 @@ Err_Renamed:
     ''' file header. Types and their material blocks are then read from tFileName.
     ''' </summary>
     Public Sub TypeFileLoad(ByVal tFileName As String)
-        On Error GoTo Err_Renamed:
+        On Error GoTo ErrorHandler:
         If Dir(tFileName, FileAttribute.Normal) = "" Then Exit Sub
 
         Dim tLine As String
@@ -935,7 +935,7 @@ Err_Renamed:
         SR.Close()
 
         Exit Sub
-Err_Renamed:
+ErrorHandler:
         If zAuto = True Then SR.Close()
         ' The reference and layer files are let go of as well.
         If Not SR2 Is Nothing Then SR2.Close()
