@@ -274,7 +274,7 @@ Public Class RoomsClass
     ''' </summary>
     Public Sub GetDGVData2(ByVal tDGV As DataGridView, ByVal tNodeSa As Integer)
         '末行節が異なる場合
-        Dim zLaCo As String = ""
+        Dim zLastValue As String = ""
 
         Dim zYY, zXX, zFlag, zRow, zSS, zNN, zKan As Integer
         For zYY = 0 To LayerCount - 1
@@ -299,7 +299,7 @@ Public Class RoomsClass
                         ' moved to the new last slot.
                         If zKan = GroupMain(zNN).NodeCount - tNodeSa - 1 Then
 
-                            zLaCo = tDGV.Item(3 + zXX, zSS + zRow).Value
+                            zLastValue = tDGV.Item(3 + zXX, zSS + zRow).Value
                         End If
 
 
@@ -318,9 +318,9 @@ Public Class RoomsClass
                         Next
 
 
-                        LayerMain(zYY).Rooms(zXX).Main(zNN).Value(zFlag - 1 + tNodeSa) = zLaCo
+                        LayerMain(zYY).Rooms(zXX).Main(zNN).Value(zFlag - 1 + tNodeSa) = zLastValue
                     Else
-                        LayerMain(zYY).Rooms(zXX).Main(zNN).Value(zFlag) = zLaCo
+                        LayerMain(zYY).Rooms(zXX).Main(zNN).Value(zFlag) = zLastValue
                     End If
                     ' Skips the group's state row.
                     zRow += 1
@@ -414,7 +414,7 @@ ErrorHandler:
     ''' </summary>
     Public Sub TypeFileSave()
         Dim SW As System.IO.StreamWriter
-        Dim zGroupNo, zIndex, zFlag, zAY As Integer
+        Dim zGroupNo, zIndex, zFlag, zTypeNo As Integer
         SW = New System.IO.StreamWriter(pFilePathTypeReference, False, System.Text.Encoding.GetEncoding("shift_jis"))
         Dim tData As String
 
@@ -457,11 +457,11 @@ ErrorHandler:
             SW.Write(tData)
 
 
-            For zAY = 0 To TypeCount - 1
+            For zTypeNo = 0 To TypeCount - 1
                 tData = ""
                 For zFlag = 0 To 4
                     ' One line per type in position order, taken from index 1.
-                    tData = tData & GroupReference(zGroupNo, zFlag, zAY + 1) & ","
+                    tData = tData & GroupReference(zGroupNo, zFlag, zTypeNo + 1) & ","
                 Next
                 tData = tData & vbCrLf
                 SW.Write(tData)
@@ -548,7 +548,7 @@ ErrorHandler:
         On Error GoTo ErrorHandler:
 
         Dim zYY, zXX, zlineIndex, zFlag As Integer
-        Dim zNodeIndex, zNN As Integer
+        Dim zNN As Integer
         ' Without a layer file nothing is loaded and the current data stays.
         If Dir(pFilePathBagData, FileAttribute.Normal) = "" Then Exit Sub
 
@@ -679,28 +679,28 @@ ErrorHandler:
         Dim tLine As String
         Dim tCSV() As String
         Dim zXX, zYY, zFlag As Integer
-        Dim zAuto As Boolean
-        Dim zBuzaiCount, zNo, zTypeIndex As Integer
+        Dim zOpened As Boolean
+        Dim zBuzaiCount, zNo, zBuzaiVersion As Integer
         Dim zID, zIndex As Integer
         Dim zGroupNo As Integer
         Dim SR2, SR3 As System.IO.StreamReader
 
 
         If Dir(pFilePathTypeReference, FileAttribute.Normal) <> "" Then
-            Dim zK_Count As Decimal
+            Dim zReferenceVersion As Decimal
             SR2 = New System.IO.StreamReader(pFilePathTypeReference, System.Text.Encoding.GetEncoding(932))
             tLine = SR2.ReadLine
             tCSV = Split(tLine, ",")
-            zK_Count = CDec(tCSV(0))
+            zReferenceVersion = CDec(tCSV(0))
 
             tLine = SR2.ReadLine
             tCSV = Split(tLine, ",") 'グループと階層
             GroupCount = tCSV(0)
-            Dim tLaCo As Integer
-            tLaCo = tCSV(1)
+            Dim tTypeCount As Integer
+            tTypeCount = tCSV(1)
 
             ReDim Preserve GroupMain(GroupCount)
-            ReDim GroupReference(GroupCount, 5, tLaCo)
+            ReDim GroupReference(GroupCount, 5, tTypeCount)
             ReDim GroupReferenceName(GroupCount, 5)
 
             NodeMax = 0
@@ -727,7 +727,7 @@ ErrorHandler:
                 tCSV = Split(tLine, ",")
 
                 ' Version 1 files hold only the first node name per group.
-                If zK_Count = 1 Then
+                If zReferenceVersion = 1 Then
                     GroupMain(zGroupNo).NodeName(0) = tCSV(0)
 
                 Else
@@ -745,7 +745,7 @@ ErrorHandler:
                     GroupReferenceName(zGroupNo, zFlag) = tCSV(zFlag)
                 Next
 
-                For zIndex = 0 To tLaCo - 1
+                For zIndex = 0 To tTypeCount - 1
                     tLine = SR2.ReadLine
 
                     tCSV = Split(tLine, ",")
@@ -763,7 +763,7 @@ ErrorHandler:
             ' Without a reference file the layout is rebuilt from the layer file header: nine
             ' groups, with group 0 getting one extra node for the colour row.
             SR3 = New System.IO.StreamReader(pFilePathBagData, System.Text.Encoding.GetEncoding(932))
-            Dim tNodeCount, zSan As Integer
+            Dim tNodeCount, zField As Integer
 
             tLine = SR3.ReadLine
             tCSV = Split(tLine, ",")
@@ -778,7 +778,7 @@ ErrorHandler:
 
                 tLine = SR3.ReadLine
                 tCSV = Split(tLine, ",")
-                zSan = 4
+                zField = 4
 
                 For zGroupNo = 0 To GroupCount - 1
                     GroupMain(zGroupNo).GroupID = zGroupNo + 1
@@ -796,15 +796,15 @@ ErrorHandler:
                     End If
                     NodeMax = NodeMax + GroupMain(zGroupNo).NodeCount + 1
                     ReDim Preserve GroupMain(zGroupNo).NodeName(GroupMain(zGroupNo).NodeCount)
-                    zSan = zSan + 1
+                    zField = zField + 1
 
                     For zFlag = 0 To GroupMain(zGroupNo).NodeCount - 3
-                        GroupMain(zGroupNo).NodeName(zFlag) = tCSV(zSan)
-                        zSan = zSan + 1
+                        GroupMain(zGroupNo).NodeName(zFlag) = tCSV(zField)
+                        zField = zField + 1
                     Next
 
-                    zSan = zSan + 1 '状況
-                    zSan = zSan + 1
+                    zField = zField + 1 '状況
+                    zField = zField + 1
                 Next
 
             End If
@@ -814,8 +814,8 @@ ErrorHandler:
         End If
 
         Dim SR As New System.IO.StreamReader(tFileName, System.Text.Encoding.GetEncoding(932))
-        ' zAuto becomes True only after SR is opened, so the error handler closes SR only then.
-        zAuto = True
+        ' zOpened becomes True only after SR is opened, so the error handler closes SR only then.
+        zOpened = True
 
 
         tLine = SR.ReadLine
@@ -864,13 +864,13 @@ ErrorHandler:
         ' line, this line is already the first block, and it is read as version 1.
         If tCSV.Count = 1 Then
             If IsNumeric(tLine) Then
-                zTypeIndex = CInt(tLine)
+                zBuzaiVersion = CInt(tLine)
             Else
-                zTypeIndex = 1
+                zBuzaiVersion = 1
             End If
             tLine = SR.ReadLine
         Else
-            zTypeIndex = 1
+            zBuzaiVersion = 1
         End If
 
 
@@ -901,7 +901,7 @@ ErrorHandler:
                 TypeMain(zNo).Buzai(zIndex).Flag = tCSV(7)
                 ' Version 1 files have no Ros or Genka. Ros then defaults to 3 and Genka to the
                 ' unit price.
-                If zTypeIndex > 1 AndAlso tCSV.Count > 10 Then
+                If zBuzaiVersion > 1 AndAlso tCSV.Count > 10 Then
                     TypeMain(zNo).Buzai(zIndex).Ros = tCSV(9)
                     TypeMain(zNo).Buzai(zIndex).Genka = tCSV(10)
                 Else
@@ -936,7 +936,7 @@ ErrorHandler:
 
         Exit Sub
 ErrorHandler:
-        If zAuto = True Then SR.Close()
+        If zOpened = True Then SR.Close()
         ' The reference and layer files are let go of as well.
         If Not SR2 Is Nothing Then SR2.Close()
         If Not SR3 Is Nothing Then SR3.Close()
@@ -950,7 +950,7 @@ ErrorHandler:
     ''' </summary>
     Private Sub ShowLayer(ByVal tDGV As DataGridView, ByVal tIndex As Integer)
         Dim zXX, zYY, zFlag, zRow, zRowStart As Integer
-        Dim tGA As Boolean
+        Dim tUnassigned As Boolean
         zRowStart = LayerMain(tIndex).StartRow
 
 
@@ -958,12 +958,12 @@ ErrorHandler:
 
             zRow = 0
             If LayerMain(tIndex).Rooms(zXX).TypeID = 0 Then
-                tGA = True
+                tUnassigned = True
             Else
-                tGA = False
+                tUnassigned = False
             End If
 
-            If tGA = True Then
+            If tUnassigned = True Then
                 tDGV.Item(3 + zXX, zRowStart + zRow).Style.BackColor = SystemColors.AppWorkspace
                 ' Unassigned rooms hide purely numeric names, such as default numbers, but keep
                 ' names given as text.
@@ -986,7 +986,7 @@ ErrorHandler:
 
             tDGV.Item(3 + zXX, zRowStart + zRow).Value = GetTypeName(LayerMain(tIndex).Rooms(zXX).TypeID)
 
-            If tGA = True Then
+            If tUnassigned = True Then
                 tDGV.Item(3 + zXX, zRowStart + zRow).Style.BackColor = SystemColors.AppWorkspace
             Else
                 tDGV.Item(3 + zXX, zRowStart + zRow).Style.BackColor = ColorTranslator.FromOle(RGB(234, 234, 234))
@@ -1002,7 +1002,7 @@ ErrorHandler:
 
                     tDGV.Item(3 + zXX, zRowStart + zRow).Value = LayerMain(tIndex).Rooms(zXX).Main(zYY).Value(zFlag)
 
-                    If tGA = True Then
+                    If tUnassigned = True Then
                         tDGV.Item(3 + zXX, zRowStart + zRow).Style.BackColor = SystemColors.AppWorkspace
 
                         ' Group 0 node 2 is the colour row. That row shows only while the colour
@@ -1045,7 +1045,7 @@ ErrorHandler:
                 End If
 
                 '新規
-                If tGA = True Then
+                If tUnassigned = True Then
                     ' Unassigned rooms have their state reset to 0, so no progress is kept for
                     ' them.
                     LayerMain(tIndex).Rooms(zXX).Main(zYY).StateLevel = 0
@@ -1208,30 +1208,30 @@ ErrorHandler:
     End Sub
     Public Sub GetLayerAndGroup(ByVal tRow As Integer, ByRef rLayer As Integer, ByRef rGroup As Integer, ByRef rIndex As Integer)
 
-        Dim zRow, zWk As Integer
+        Dim zRow, zOffset As Integer
 
         ' Offset inside the layer block. Offsets 0 and 1 are the name and type rows and give
         ' rGroup = -1.
         zRow = tRow Mod (NodeMax + 2)
-        zWk = zRow - 2
+        zOffset = zRow - 2
         rLayer = GetLayer(tRow)
 
 
-        If zWk < 0 Then
+        If zOffset < 0 Then
             rGroup = -1
             Exit Sub
         End If
 
 
         For rGroup = 0 To GroupCount - 1
-            ' zWk equal to NodeCount is the group's state row. With NodeCount 4 in group 0,
+            ' zOffset equal to NodeCount is the group's state row. With NodeCount 4 in group 0,
             ' offsets 0 to 3 are its nodes, 4 is its state row, and 5 becomes offset 0 of group 1.
             ' A row past every group leaves rGroup at GroupCount and rIndex unchanged.
-            If zWk <= GroupMain(rGroup).NodeCount Then
-                rIndex = zWk
+            If zOffset <= GroupMain(rGroup).NodeCount Then
+                rIndex = zOffset
                 Exit For
             End If
-            zWk = zWk - GroupMain(rGroup).NodeCount - 1
+            zOffset = zOffset - GroupMain(rGroup).NodeCount - 1
         Next
 
     End Sub
@@ -1365,23 +1365,17 @@ ErrorHandler:
     ''' </summary>
     Public Sub LayerCopy(ByVal tDGV As DataGridView, ByVal tLayer As Integer, ByVal tCount As Integer)
 
-        Dim zXX, zYY, zSXX, zRow As Integer
+        Dim zXX, zSXX As Integer
 
 
-        zRow = LayerMain(tLayer).StartRow
         For zXX = 1 To tCount
             If tLayer + zXX >= LayerCount Then Exit For
             For zSXX = 0 To LayerRoomCount - 1
-                zYY = 0
-                zYY = zYY + 1
                 LayerMain(tLayer + zXX).Rooms(zSXX).TypeID = LayerMain(tLayer).Rooms(zSXX).TypeID
-                zYY = zYY + 1
                 For zFlag = 0 To GroupCount - 1
                     For zID = 0 To GroupMain(zFlag).NodeCount - 1
                         LayerMain(tLayer + zXX).Rooms(zSXX).Main(zFlag).Value(zID) = LayerMain(tLayer).Rooms(zSXX).Main(zFlag).Value(zID)
-                        zYY = zYY + 1
                     Next
-                    zYY = zYY + 1
                 Next
 
             Next
@@ -1544,9 +1538,7 @@ ErrorHandler:
         Next
     End Sub
     Public Function GetNodeCount(ByVal tGroupID) As Integer
-        Dim zNo As Integer
-        zNo = GroupMain(tGroupID).NodeCount
-        Return zNo
+        Return GroupMain(tGroupID).NodeCount
     End Function
     ''' <summary>
     ''' One default type "A" with ID 1. Node 0 of each group is "0" and the rest are empty.
@@ -1619,8 +1611,7 @@ ErrorHandler:
     ''' highest row used.
     ''' </summary>
     Public Function GetTypeCombo(ByRef tType(,) As String) As Integer
-        Dim zXX, zCount As Integer
-        zCount = 0
+        Dim zXX As Integer
         ReDim tType(TypeCount, 2)
         For zXX = 0 To TypeCount - 1
             tType(TypeMain(zXX).ShowID, 0) = TypeMain(zXX).TypeID
@@ -2045,7 +2036,7 @@ ErrorHandler:
 
     End Sub
     Public Sub SetBuzaiList(ByVal tDGV As DataGridView)
-        Dim zYY, zXX As Integer
+        Dim zYY As Integer
         tDGV.RowCount = AllBuzaiCount
         For zYY = 0 To AllBuzaiCount - 1
             tDGV.Item(0, zYY).Value = AllBuzai(zYY).Name 'セット
@@ -2238,26 +2229,18 @@ ErrorHandler:
             Return RGB(255, 255, 255)
         End If
 
-        Dim aka As String
-        aka = htColor(tColorName)
-
         ' Drops the position, so "1,3950487" gives 3950487.
-        Return CLng(Split(aka, ",")(1))
+        Return CLng(Split(htColor(tColorName), ",")(1))
     End Function
     Public Function GetColorName(ByVal tIndex As String) As String
         GetColorName = "未定"
-        Dim zZZ As Integer
-        Dim zZZZ As String
-        zZZ = 1
 
         ' Index 0 means no colour and keeps the default name.
         If tIndex = 0 Then
 
         Else
             For Each de As DictionaryEntry In htColor
-                zZZZ = de.Value
-                zZZZ = Split(zZZZ, ",")(0)
-                If tIndex = zZZZ Then
+                If tIndex = Split(de.Value, ",")(0) Then
                     GetColorName = de.Key
                     Exit For
                 End If
@@ -2277,7 +2260,6 @@ ErrorHandler:
         Dim zYY, zXX, zID As Integer
         Dim zSou As Single 'ファイル用
         Dim zTable As String
-        Dim zKamoku As String
         For zYY = 0 To AllBuzaiCount - 1
             AllBuzai(zYY).Suryou = 0
             AllBuzai(zYY).Konkyo = 0
@@ -2290,7 +2272,6 @@ ErrorHandler:
         For zID = 0 To 1
             zTable = ""
             zSou = -1
-            zKamoku = ""
             For zXX = 1 To GroupCount
                 ' Hidden groups are left out only of the file at pFilePathBuzaiGenka. The
                 ' temporary material file keeps every group, so CreateBuzaiList reads them all
@@ -2310,8 +2291,6 @@ ErrorHandler:
                                 Case 1
                                     zTable = "労務費"
                             End Select
-
-                            zKamoku = zTable & " 計"
 
                             zTable = zTable & vbCrLf
                             SW.Write(zTable)
@@ -2378,7 +2357,7 @@ ErrorHandler:
     ''' </summary>
     Private Sub TypeBuzaiPlus(ByVal tTypeID As Integer)
         Dim zZZ, zZZZ As Integer
-        Dim zKouri As String
+        Dim zKonkyo As String
         For zZZ = 0 To TypeMain(tTypeID).BuzaiCount - 1
             For zZZZ = 0 To AllBuzaiCount - 1
                 If AllBuzai(zZZZ).BuiID = TypeMain(tTypeID).Buzai(zZZ).BuiID And AllBuzai(zZZZ).Name = TypeMain(tTypeID).Buzai(zZZ).Name And AllBuzai(zZZZ).Shiire = TypeMain(tTypeID).Buzai(zZZ).Shiire And AllBuzai(zZZZ).Flag = TypeMain(tTypeID).Buzai(zZZ).Flag Then
@@ -2386,10 +2365,10 @@ ErrorHandler:
                     AllBuzai(zZZZ).Suryou = AllBuzai(zZZZ).Suryou + TypeMain(tTypeID).Buzai(zZZ).Suryou
                     ' Konkyo adds the type's first node value for the line's group, such as an
                     ' area, when it is numeric.
-                    zKouri = GetTypeData(tTypeID + 1, TypeMain(tTypeID).Buzai(zZZ).BuiID - 1, 0)
+                    zKonkyo = GetTypeData(tTypeID + 1, TypeMain(tTypeID).Buzai(zZZ).BuiID - 1, 0)
 
-                    If IsNumeric(zKouri) = False Then Exit For
-                    AllBuzai(zZZZ).Konkyo = AllBuzai(zZZZ).Konkyo + zKouri
+                    If IsNumeric(zKonkyo) = False Then Exit For
+                    AllBuzai(zZZZ).Konkyo = AllBuzai(zZZZ).Konkyo + zKonkyo
                     Exit For
                 End If
             Next
@@ -2538,11 +2517,9 @@ ErrorHandler:
     End Sub
     Public Sub MoveRoom(ByVal tDGV As DataGridView, ByVal tHoukou As Integer, ByVal tLayerID As Integer, ByVal tRoomID As Integer)
         Dim zXX, zYY As Integer
-        Dim zSx As Integer
 
         Dim zFirst As Integer
         Dim zLast As Integer
-        Dim zID As Integer
         ' Pending grid edits are pulled into LayerMain first, because the shift works on LayerMain
         ' only.
         GetDGVData(tDGV)
@@ -2551,7 +2528,7 @@ ErrorHandler:
         zLast = -1
 
 
-        Dim zBA As Double
+        Dim zNode As Integer
         ' With tHoukou -1 the search looks for the nearest room with TypeID 0 at a higher index;
         ' otherwise it looks at a lower index. Rooms then shift toward that free room.
         If tHoukou = -1 Then
@@ -2590,8 +2567,8 @@ ErrorHandler:
                 LayerMain(tLayerID).Rooms(zLast + zXX * tHoukou).Main(zYY).StateLevel = LayerMain(tLayerID).Rooms(zLast + zXX * tHoukou + tHoukou).Main(zYY).StateLevel
                 LayerMain(tLayerID).Rooms(zLast + zXX * tHoukou).Main(zYY).GroupID = LayerMain(tLayerID).Rooms(zLast + zXX * tHoukou + tHoukou).Main(zYY).GroupID
 
-                For zBA = 0 To GroupMain(zYY).NodeCount - 1
-                    LayerMain(tLayerID).Rooms(zLast + zXX * tHoukou).Main(zYY).Value(zBA) = LayerMain(tLayerID).Rooms(zLast + zXX * tHoukou + tHoukou).Main(zYY).Value(zBA)
+                For zNode = 0 To GroupMain(zYY).NodeCount - 1
+                    LayerMain(tLayerID).Rooms(zLast + zXX * tHoukou).Main(zYY).Value(zNode) = LayerMain(tLayerID).Rooms(zLast + zXX * tHoukou + tHoukou).Main(zYY).Value(zNode)
                 Next
             Next
 
