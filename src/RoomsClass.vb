@@ -126,7 +126,7 @@ Public Class RoomsClass
     ''' node rows followed by its state row.
     ''' </summary>
     Public Sub ShowALL(ByVal tDGV As DataGridView)
-        Dim zYY, zXX, zFlag, zRow As Integer
+        Dim zYY, zXX, zNode, zRow As Integer
         ' Mono's grid fails to remove the row that holds the current cell, so it is let go first.
         tDGV.CurrentCell = Nothing
         tDGV.RowCount = 0
@@ -178,11 +178,11 @@ Public Class RoomsClass
             For zXX = 0 To GroupCount - 1
                 '区分の項目描画
                 tDGV.Item(0, zRow).Value = GroupMain(zXX).Name '区分の名称
-                For zFlag = 0 To GroupMain(zXX).NodeCount - 1
+                For zNode = 0 To GroupMain(zXX).NodeCount - 1
                     ' Rows of hidden groups are hidden, not removed, so the block stays NodeMax +
                     ' 2 rows and the row arithmetic still holds.
                     tDGV.Rows(zRow).Visible = GroupMain(zXX).VisibleFlag
-                    tDGV.Item(2, zRow).Value = GroupMain(zXX).NodeName(zFlag)
+                    tDGV.Item(2, zRow).Value = GroupMain(zXX).NodeName(zNode)
                     zRow += 1
                 Next
 
@@ -200,7 +200,7 @@ Public Class RoomsClass
 
         '区切り線
         For zXX = 0 To GroupCount - 1
-            For zFlag = 0 To GroupMain(zXX).NodeCount - 1
+            For zNode = 0 To GroupMain(zXX).NodeCount - 1
                 If GroupMain(zXX).VisibleFlag = False Then
                     DrawLine += 1
                 Else
@@ -241,7 +241,7 @@ Public Class RoomsClass
     ''' </summary>
     Public Sub GetDGVData(ByVal tDGV As DataGridView)
         '部屋
-        Dim zYY, zXX, zFlag, zRow, zSS, zNN As Integer
+        Dim zYY, zXX, zNode, zRow, zSS, zNN As Integer
         tDGV.RowCount = LayerCount * (NodeMax + 2)
         tDGV.ColumnCount = LayerRoomCount + 3 '部屋名、部屋タイプ
 
@@ -256,8 +256,8 @@ Public Class RoomsClass
                 zRow += 1 '部屋タイプ
                 zRow += 1 '選択番号
                 For zNN = 0 To GroupCount - 1
-                    For zFlag = 0 To GroupMain(zNN).NodeCount - 1
-                        LayerMain(zYY).Rooms(zXX).Main(zNN).Value(zFlag) = tDGV.Item(3 + zXX, zSS + zRow).Value
+                    For zNode = 0 To GroupMain(zNN).NodeCount - 1
+                        LayerMain(zYY).Rooms(zXX).Main(zNN).Value(zNode) = tDGV.Item(3 + zXX, zSS + zRow).Value
                         zRow += 1
                     Next
                     zRow += 1
@@ -276,7 +276,7 @@ Public Class RoomsClass
         '末行節が異なる場合
         Dim zLastValue As String = ""
 
-        Dim zYY, zXX, zFlag, zRow, zSS, zNN, zKan As Integer
+        Dim zYY, zXX, zNode, zRow, zSS, zNN, zKan As Integer
         For zYY = 0 To LayerCount - 1
             zSS = LayerMain(zYY).StartRow
             LayerMain(zYY).Name = tDGV.Item(1, zSS).Value '階層ユーザーがかえれるように
@@ -288,12 +288,12 @@ Public Class RoomsClass
                 zRow += 1 '部屋タイプ
                 zRow += 1 '選択番号
                 For zNN = 0 To GroupCount - 1
-                    zFlag = 0
+                    zNode = 0
                     For zKan = 0 To GroupMain(zNN).NodeCount - tNodeSa - 1
 
                         If zKan < GroupMain(zNN).NodeCount - 1 Then
-                            LayerMain(zYY).Rooms(zXX).Main(zNN).Value(zFlag) = tDGV.Item(3 + zXX, zSS + zRow).Value
-                            zFlag = zFlag + 1
+                            LayerMain(zYY).Rooms(zXX).Main(zNN).Value(zNode) = tDGV.Item(3 + zXX, zSS + zRow).Value
+                            zNode = zNode + 1
                         End If
                         ' The last old row of a group is its completion date. It is kept aside and
                         ' moved to the new last slot.
@@ -314,13 +314,13 @@ Public Class RoomsClass
                         '183のの節を入れて
                         ReDim Preserve LayerMain(zYY).Rooms(zXX).Main(zNN).Value(GroupMain(zNN).NodeCount)
                         For zKan = 0 To tNodeSa - 1
-                            LayerMain(zYY).Rooms(zXX).Main(zNN).Value(zFlag - 1 + zKan) = ""
+                            LayerMain(zYY).Rooms(zXX).Main(zNN).Value(zNode - 1 + zKan) = ""
                         Next
 
 
-                        LayerMain(zYY).Rooms(zXX).Main(zNN).Value(zFlag - 1 + tNodeSa) = zLastValue
+                        LayerMain(zYY).Rooms(zXX).Main(zNN).Value(zNode - 1 + tNodeSa) = zLastValue
                     Else
-                        LayerMain(zYY).Rooms(zXX).Main(zNN).Value(zFlag) = zLastValue
+                        LayerMain(zYY).Rooms(zXX).Main(zNN).Value(zNode) = zLastValue
                     End If
                     ' Skips the group's state row.
                     zRow += 1
@@ -348,7 +348,7 @@ Public Class RoomsClass
         GetDGVData(tDGV)
 
 
-        Dim zYY, zXX, zSS, zFlag As Integer
+        Dim zYY, zXX, zSS, zNode As Integer
         Dim SW As New System.IO.StreamWriter(pFilePathBagData, False, System.Text.Encoding.GetEncoding("shift_jis"))
 
         Dim tData As String
@@ -366,8 +366,8 @@ Public Class RoomsClass
         SW.Write(tData)
         tData = "階層,番号,タイプ,,"
         For zXX = 0 To GroupCount - 1
-            For zFlag = 0 To GroupMain(zXX).NodeCount - 1
-                tData = tData & GroupMain(zXX).NodeName(zFlag) & ","
+            For zNode = 0 To GroupMain(zXX).NodeCount - 1
+                tData = tData & GroupMain(zXX).NodeName(zNode) & ","
             Next
             tData = tData & ","
         Next
@@ -387,8 +387,8 @@ Public Class RoomsClass
                 tData = tData & LayerMain(zYY).Rooms(zSS).TypeID & ","
 
                 For zXX = 0 To GroupCount - 1
-                    For zFlag = 0 To GroupMain(zXX).NodeCount - 1
-                        tData = tData & LayerMain(zYY).Rooms(zSS).Main(zXX).Value(zFlag) & ","
+                    For zNode = 0 To GroupMain(zXX).NodeCount - 1
+                        tData = tData & LayerMain(zYY).Rooms(zSS).Main(zXX).Value(zNode) & ","
                     Next
                     tData = tData & LayerMain(zYY).Rooms(zSS).Main(zXX).StateLevel & ","
 
@@ -414,7 +414,7 @@ ErrorHandler:
     ''' </summary>
     Public Sub TypeFileSave()
         Dim SW As System.IO.StreamWriter
-        Dim zGroupNo, zIndex, zFlag, zTypeNo As Integer
+        Dim zGroupNo, zIndex, zColumn, zTypeNo As Integer
         SW = New System.IO.StreamWriter(pFilePathTypeReference, False, System.Text.Encoding.GetEncoding("shift_jis"))
         Dim tData As String
 
@@ -449,8 +449,8 @@ ErrorHandler:
             SW.Write(tData)
 
             tData = ""
-            For zFlag = 0 To 4 '名称5つ
-                tData = tData & GroupReferenceName(zGroupNo, zFlag) & ","
+            For zColumn = 0 To 4 '名称5つ
+                tData = tData & GroupReferenceName(zGroupNo, zColumn) & ","
             Next
 
             tData = tData & vbCrLf
@@ -459,9 +459,9 @@ ErrorHandler:
 
             For zTypeNo = 0 To TypeCount - 1
                 tData = ""
-                For zFlag = 0 To 4
+                For zColumn = 0 To 4
                     ' One line per type in position order, taken from index 1.
-                    tData = tData & GroupReference(zGroupNo, zFlag, zTypeNo + 1) & ","
+                    tData = tData & GroupReference(zGroupNo, zColumn, zTypeNo + 1) & ","
                 Next
                 tData = tData & vbCrLf
                 SW.Write(tData)
@@ -547,7 +547,7 @@ ErrorHandler:
     Public Sub SetDataGridData(ByVal tDGV As DataGridView, ByRef tLayerCount As Integer, ByRef tRoomCount As Integer)
         On Error GoTo ErrorHandler:
 
-        Dim zYY, zXX, zlineIndex, zFlag As Integer
+        Dim zYY, zXX, zlineIndex, zNode As Integer
         Dim zNN As Integer
         ' Without a layer file nothing is loaded and the current data stays.
         If Dir(pFilePathBagData, FileAttribute.Normal) = "" Then Exit Sub
@@ -613,16 +613,16 @@ ErrorHandler:
 
 
                 For zNN = 0 To GroupCount - 1
-                    For zFlag = 0 To GroupMain(zNN).NodeCount - 1
+                    For zNode = 0 To GroupMain(zNN).NodeCount - 1
 
 
 
                         ' Rows shorter than the current group layout give empty values and state
                         ' 0.
                         If tCSV.Count > zlineIndex Then
-                            LayerMain(zYY).Rooms(zXX).Main(zNN).Value(zFlag) = tCSV(zlineIndex)
+                            LayerMain(zYY).Rooms(zXX).Main(zNN).Value(zNode) = tCSV(zlineIndex)
                         Else
-                            LayerMain(zYY).Rooms(zXX).Main(zNN).Value(zFlag) = ""
+                            LayerMain(zYY).Rooms(zXX).Main(zNN).Value(zNode) = ""
                         End If
 
                         zlineIndex = zlineIndex + 1
@@ -678,10 +678,10 @@ ErrorHandler:
 
         Dim tLine As String
         Dim tCSV() As String
-        Dim zXX, zYY, zFlag As Integer
+        Dim zXX, zYY, zColumn, zNode, zField As Integer
         Dim zOpened As Boolean
         Dim zBuzaiCount, zNo, zBuzaiVersion As Integer
-        Dim zID, zIndex As Integer
+        Dim zIndex As Integer
         Dim zGroupNo As Integer
         Dim SR2, SR3 As System.IO.StreamReader
 
@@ -741,17 +741,17 @@ ErrorHandler:
                 tCSV = Split(tLine, ",")
 
 
-                For zFlag = 0 To 4
-                    GroupReferenceName(zGroupNo, zFlag) = tCSV(zFlag)
+                For zColumn = 0 To 4
+                    GroupReferenceName(zGroupNo, zColumn) = tCSV(zColumn)
                 Next
 
                 For zIndex = 0 To tTypeCount - 1
                     tLine = SR2.ReadLine
 
                     tCSV = Split(tLine, ",")
-                    For zFlag = 0 To 4
+                    For zColumn = 0 To 4
                         ' Stored from index 1, matching GroupReference's type index.
-                        GroupReference(zGroupNo, zFlag, zIndex + 1) = tCSV(zFlag)
+                        GroupReference(zGroupNo, zColumn, zIndex + 1) = tCSV(zColumn)
                     Next
                 Next
             Next
@@ -763,7 +763,7 @@ ErrorHandler:
             ' Without a reference file the layout is rebuilt from the layer file header: nine
             ' groups, with group 0 getting one extra node for the colour row.
             SR3 = New System.IO.StreamReader(pFilePathBagData, System.Text.Encoding.GetEncoding(932))
-            Dim tNodeCount, zField As Integer
+            Dim tNodeCount As Integer
 
             tLine = SR3.ReadLine
             tCSV = Split(tLine, ",")
@@ -798,8 +798,8 @@ ErrorHandler:
                     ReDim Preserve GroupMain(zGroupNo).NodeName(GroupMain(zGroupNo).NodeCount)
                     zField = zField + 1
 
-                    For zFlag = 0 To GroupMain(zGroupNo).NodeCount - 3
-                        GroupMain(zGroupNo).NodeName(zFlag) = tCSV(zField)
+                    For zNode = 0 To GroupMain(zGroupNo).NodeCount - 3
+                        GroupMain(zGroupNo).NodeName(zNode) = tCSV(zField)
                         zField = zField + 1
                     Next
 
@@ -832,17 +832,17 @@ ErrorHandler:
             tLine = SR.ReadLine '項目読込
             tCSV = Split(tLine, ",") '項目
 
-            zFlag = 0
+            zField = 0
             ' A blank line ends the type list early; TypeCount is not lowered.
             If tLine = "" Then Exit For
 
-            TypeMain(zIndex).TypeID = tCSV(zFlag)
-            zFlag = zFlag + 1
+            TypeMain(zIndex).TypeID = tCSV(zField)
+            zField = zField + 1
 
-            TypeMain(zIndex).ShowID = tCSV(zFlag)
-            zFlag = zFlag + 1
-            TypeMain(zIndex).Name = tCSV(zFlag)
-            zFlag = zFlag + 1
+            TypeMain(zIndex).ShowID = tCSV(zField)
+            zField = zField + 1
+            TypeMain(zIndex).Name = tCSV(zField)
+            zField = zField + 1
 
             ReDim TypeMain(zIndex).Main(GroupCount)
             For zXX = 0 To GroupCount - 1
@@ -850,10 +850,10 @@ ErrorHandler:
                 For zYY = 0 To GroupMain(zXX).NodeCount - 1
                     TypeMain(zIndex).Main(zXX).GroupID = zXX + 1
                     ' Missing trailing fields leave those values empty.
-                    If tCSV.Count > zFlag Then
-                        TypeMain(zIndex).Main(zXX).Value(zYY) = tCSV(zFlag)
+                    If tCSV.Count > zField Then
+                        TypeMain(zIndex).Main(zXX).Value(zYY) = tCSV(zField)
                     End If
-                    zFlag = zFlag + 1
+                    zField = zField + 1
                 Next
             Next
         Next
@@ -921,10 +921,10 @@ ErrorHandler:
             ReDim GroupReference(GroupCount, 5, TypeCount)
 
             For zNo = 0 To GroupCount - 1
-                For zFlag = 0 To 4
-                    GroupReferenceName(zNo, zFlag) = ""
+                For zColumn = 0 To 4
+                    GroupReferenceName(zNo, zColumn) = ""
                     For zIndex = 0 To TypeCount - 1
-                        GroupReference(zNo, zFlag, zIndex) = ""
+                        GroupReference(zNo, zColumn, zIndex) = ""
                     Next
                 Next
             Next
@@ -949,7 +949,7 @@ ErrorHandler:
     ''' rooms to 0.
     ''' </summary>
     Private Sub ShowLayer(ByVal tDGV As DataGridView, ByVal tIndex As Integer)
-        Dim zXX, zYY, zFlag, zRow, zRowStart As Integer
+        Dim zXX, zYY, zNode, zRow, zRowStart As Integer
         Dim tUnassigned As Boolean
         zRowStart = LayerMain(tIndex).StartRow
 
@@ -997,26 +997,26 @@ ErrorHandler:
 
             For zYY = 0 To GroupCount - 1
                 '区分の項目描画
-                For zFlag = 0 To GroupMain(zYY).NodeCount - 1
+                For zNode = 0 To GroupMain(zYY).NodeCount - 1
 
 
-                    tDGV.Item(3 + zXX, zRowStart + zRow).Value = LayerMain(tIndex).Rooms(zXX).Main(zYY).Value(zFlag)
+                    tDGV.Item(3 + zXX, zRowStart + zRow).Value = LayerMain(tIndex).Rooms(zXX).Main(zYY).Value(zNode)
 
                     If tUnassigned = True Then
                         tDGV.Item(3 + zXX, zRowStart + zRow).Style.BackColor = SystemColors.AppWorkspace
 
                         ' Group 0 node 2 is the colour row. That row shows only while the colour
                         ' flag is on and group 0 is shown.
-                        If zYY = 0 And zFlag = 2 Then
+                        If zYY = 0 And zNode = 2 Then
                             tDGV.Rows(zRowStart + zRow).Visible = FormMain.pColorUseFlag And GroupMain(0).VisibleFlag
                         End If
 
                     Else
-                        If zYY = 0 And zFlag = 2 Then
+                        If zYY = 0 And zNode = 2 Then
 
                             ' The colour cell is painted with the colour named in it; unknown
                             ' names give white.
-                            tDGV.Item(3 + zXX, zRowStart + zRow).Style.BackColor = ColorTranslator.FromOle(GetColor(LayerMain(tIndex).Rooms(zXX).Main(zYY).Value(zFlag)))
+                            tDGV.Item(3 + zXX, zRowStart + zRow).Style.BackColor = ColorTranslator.FromOle(GetColor(LayerMain(tIndex).Rooms(zXX).Main(zYY).Value(zNode)))
                             tDGV.Rows(zRowStart + zRow).Visible = FormMain.pColorUseFlag And GroupMain(0).VisibleFlag
 
                         Else
@@ -1067,7 +1067,7 @@ ErrorHandler:
 
         For zYY = 0 To GroupCount - 1
             '区分の項目描画
-            For zFlag = 0 To GroupMain(zYY).NodeCount - 1
+            For zNode = 0 To GroupMain(zYY).NodeCount - 1
                 ShowGoukei(tDGV, zRowStart + zRow)
                 zRow = zRow + 1
             Next
@@ -1241,7 +1241,7 @@ ErrorHandler:
     ''' with tUnderFlag True over 4 floors gives B2F, B1F, 1F, 2F.
     ''' </summary>
     Public Sub CreateALL(ByVal tX As Integer, ByVal tY As Integer, ByVal tStartKai As Integer, ByVal tUnderFlag As Boolean)
-        Dim zXX, zYY, zStartKai, zFlag As Integer
+        Dim zXX, zYY, zStartKai, zGroup As Integer
 
         LayerCount = tY
         LayerRoomCount = tX
@@ -1277,11 +1277,11 @@ ErrorHandler:
                 ' NodeCount.
                 ReDim LayerMain(zXX).Rooms(zYY).Main(GroupCount)
 
-                For zFlag = 0 To GroupCount - 1
-                    LayerMain(zXX).Rooms(zYY).Main(zFlag).StateLevel = 0
-                    LayerMain(zXX).Rooms(zYY).Main(zFlag).GroupID = zFlag + 1
+                For zGroup = 0 To GroupCount - 1
+                    LayerMain(zXX).Rooms(zYY).Main(zGroup).StateLevel = 0
+                    LayerMain(zXX).Rooms(zYY).Main(zGroup).GroupID = zGroup + 1
 
-                    ReDim LayerMain(zXX).Rooms(zYY).Main(zFlag).Value(GroupMain(zFlag).NodeCount)
+                    ReDim LayerMain(zXX).Rooms(zYY).Main(zGroup).Value(GroupMain(zGroup).NodeCount)
                 Next
             Next
 
@@ -1305,7 +1305,7 @@ ErrorHandler:
     ''' names are filled, and layer names are always reset.
     ''' </summary>
     Public Sub ReCreateALL(ByVal tX As Integer, ByVal tY As Integer, ByVal tStartKai As Integer, ByVal tUnderFlag As Boolean)
-        Dim zXX, zYY, zStartKai, zFlag As Integer
+        Dim zXX, zYY, zStartKai, zGroup As Integer
 
         LayerCount = tY
         LayerRoomCount = tX
@@ -1336,10 +1336,10 @@ ErrorHandler:
                 LayerMain(zXX).Rooms(zYY).EnabledFlag = True
                 ReDim Preserve LayerMain(zXX).Rooms(zYY).Main(GroupCount)
 
-                For zFlag = 0 To GroupCount - 1
-                    LayerMain(zXX).Rooms(zYY).Main(zFlag).GroupID = zFlag + 1
+                For zGroup = 0 To GroupCount - 1
+                    LayerMain(zXX).Rooms(zYY).Main(zGroup).GroupID = zGroup + 1
 
-                    ReDim Preserve LayerMain(zXX).Rooms(zYY).Main(zFlag).Value(GroupMain(zFlag).NodeCount)
+                    ReDim Preserve LayerMain(zXX).Rooms(zYY).Main(zGroup).Value(GroupMain(zGroup).NodeCount)
                 Next
             Next
 
@@ -1372,9 +1372,9 @@ ErrorHandler:
             If tLayer + zXX >= LayerCount Then Exit For
             For zSXX = 0 To LayerRoomCount - 1
                 LayerMain(tLayer + zXX).Rooms(zSXX).TypeID = LayerMain(tLayer).Rooms(zSXX).TypeID
-                For zFlag = 0 To GroupCount - 1
-                    For zID = 0 To GroupMain(zFlag).NodeCount - 1
-                        LayerMain(tLayer + zXX).Rooms(zSXX).Main(zFlag).Value(zID) = LayerMain(tLayer).Rooms(zSXX).Main(zFlag).Value(zID)
+                For zGroup = 0 To GroupCount - 1
+                    For zID = 0 To GroupMain(zGroup).NodeCount - 1
+                        LayerMain(tLayer + zXX).Rooms(zSXX).Main(zGroup).Value(zID) = LayerMain(tLayer).Rooms(zSXX).Main(zGroup).Value(zID)
                     Next
                 Next
 
@@ -1544,7 +1544,7 @@ ErrorHandler:
     ''' One default type "A" with ID 1. Node 0 of each group is "0" and the rest are empty.
     ''' </summary>
     Public Sub DefaultType()
-        Dim zXX, zYY, zFlag As Integer
+        Dim zXX, zYY, zNode As Integer
         TypeCount = 1
         ReDim TypeMain(TypeCount)
         '各種類の個数を呼んで
@@ -1562,8 +1562,8 @@ ErrorHandler:
         For zYY = 0 To GroupCount - 1 '種類全部
             TypeMain(0).Main(zYY).Value(0) = "0"  '状況＝未着手
 
-            For zFlag = 1 To GroupMain(zYY).NodeCount - 1
-                TypeMain(0).Main(zYY).Value(zFlag) = ""
+            For zNode = 1 To GroupMain(zYY).NodeCount - 1
+                TypeMain(0).Main(zYY).Value(zNode) = ""
             Next
         Next
 
@@ -1625,7 +1625,7 @@ ErrorHandler:
         Return LayerMain(tLayerID).Rooms(tRoomID).TypeID
     End Function
     Public Sub SetTypeID(ByVal tDGV As DataGridView, ByVal tTypeID As Integer, ByVal tLayerID As Integer, ByVal tRoomID As Integer)
-        Dim zXX, zFlag As Integer
+        Dim zXX, zNode As Integer
 
         If tRoomID >= LayerRoomCount Then Exit Sub
         ' Pending grid edits are read first, or the redraw below would discard them. An open
@@ -1638,15 +1638,15 @@ ErrorHandler:
         LayerMain(tLayerID).Rooms(tRoomID).TypeID = tTypeID
         LayerMain(tLayerID).Rooms(tRoomID).EnabledFlag = True
         For zXX = 0 To GroupCount - 1
-            For zFlag = 0 To GroupMain(zXX).NodeCount - 1
+            For zNode = 0 To GroupMain(zXX).NodeCount - 1
                 ' Completion dates are neither overwritten by type data nor cleared.
-                If GroupMain(zXX).NodeName(zFlag) = "完了日" Then
+                If GroupMain(zXX).NodeName(zNode) = "完了日" Then
                 Else
                     If tTypeID > 0 Then '0なら白紙に戻す
                         ' Type n is taken from TypeMain(n - 1).
-                        LayerMain(tLayerID).Rooms(tRoomID).Main(zXX).Value(zFlag) = TypeMain(tTypeID - 1).Main(zXX).Value(zFlag)
+                        LayerMain(tLayerID).Rooms(tRoomID).Main(zXX).Value(zNode) = TypeMain(tTypeID - 1).Main(zXX).Value(zNode)
                     Else
-                        LayerMain(tLayerID).Rooms(tRoomID).Main(zXX).Value(zFlag) = ""
+                        LayerMain(tLayerID).Rooms(tRoomID).Main(zXX).Value(zNode) = ""
                     End If
                 End If
             Next
@@ -1660,7 +1660,7 @@ ErrorHandler:
     ''' group, which this grid lacks, hence minus GroupCount.
     ''' </summary>
     Public Sub ShowTypeCreate(ByVal tDGV As DataGridView)
-        Dim zXX, zYY, zFlag, zCol As Integer
+        Dim zXX, zYY, zNode, zCol As Integer
         tDGV.RowCount = TypeCount
         tDGV.ColumnCount = NodeMax + 3 - GroupCount
 
@@ -1671,11 +1671,11 @@ ErrorHandler:
 
         zCol = 3
         For zXX = 0 To GroupCount - 1
-            For zFlag = 0 To GroupMain(zXX).NodeCount - 1
-                If zFlag = 0 Then
-                    tDGV.Columns(zCol).HeaderText = GroupMain(zXX).Name & ":" & GroupMain(zXX).NodeName(zFlag)
+            For zNode = 0 To GroupMain(zXX).NodeCount - 1
+                If zNode = 0 Then
+                    tDGV.Columns(zCol).HeaderText = GroupMain(zXX).Name & ":" & GroupMain(zXX).NodeName(zNode)
                 Else
-                    tDGV.Columns(zCol).HeaderText = GroupMain(zXX).NodeName(zFlag)
+                    tDGV.Columns(zCol).HeaderText = GroupMain(zXX).NodeName(zNode)
                 End If
                 zCol = zCol + 1
             Next
@@ -1694,8 +1694,8 @@ ErrorHandler:
             zCol = 3
             For zYY = 0 To GroupCount - 1
                 '区分の名称
-                For zFlag = 0 To GroupMain(zYY).NodeCount - 1
-                    tDGV.Item(zCol, zXX).Value = TypeMain(zXX).Main(zYY).Value(zFlag)
+                For zNode = 0 To GroupMain(zYY).NodeCount - 1
+                    tDGV.Item(zCol, zXX).Value = TypeMain(zXX).Main(zYY).Value(zNode)
                     zCol = zCol + 1
                 Next
             Next
