@@ -11,7 +11,7 @@ Public Class FormMain
     Dim HitCellRow As Integer           '右クリックされた部分の行を保持
     Dim RoomCount As Integer            '部屋数を保持
     Dim LayerCount As Integer           '階層数を保持
-    Dim OpenFileName As String          'ファイルの基本フォルダを保持
+    Dim BaseFolder As String            'ファイルの基本フォルダを保持
     Dim SelectTypeIndex As Integer      'ボタンが選択されているインデックス
     Public pEditMode As Integer         '編集モード設定
     '0:無し 1:タイプ 2:状態   3:色   4:工種別　のいづれかを保持
@@ -48,7 +48,7 @@ Public Class FormMain
         RoomMain.Dispose()
     End Sub
     Private Sub FormMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        OpenFileName = Application.StartupPath
+        BaseFolder = Application.StartupPath
         pColorUseFlag = True
         RoomMain = New RoomsClass()
 
@@ -67,12 +67,12 @@ Public Class FormMain
         DataGridViewMain.ContextMenuStrip = ContextMenuStripGrid
 
         'プロジェクトフォルダ内のファイルへのパス保持
-        pFilePathBagData = OpenFileName & "\BagData.csv"
-        pFilePathColorDat = OpenFileName & "\Color.dat"
-        pFilePathBagType = OpenFileName & "\BagType.nstt"
-        pFilePathTypeReference = OpenFileName & "\BagTypeReference.nstr"
-        pFilePathBuzaiGenka = OpenFileName & "\BuzaiGenka.csv"
-        pFilePathBuzaiTmp = OpenFileName & "\BuzaiGenkaTmp.dat"
+        pFilePathBagData = BaseFolder & "\BagData.csv"
+        pFilePathColorDat = BaseFolder & "\Color.dat"
+        pFilePathBagType = BaseFolder & "\BagType.nstt"
+        pFilePathTypeReference = BaseFolder & "\BagTypeReference.nstr"
+        pFilePathBuzaiGenka = BaseFolder & "\BuzaiGenka.csv"
+        pFilePathBuzaiTmp = BaseFolder & "\BuzaiGenkaTmp.dat"
 
         '工種情報読込
         RoomMain.LoadGroup()
@@ -282,12 +282,11 @@ Public Class FormMain
 
     Private Sub DataGridViewMain_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridViewMain.CellClick
         '選択されている場所を表す為行と列を取得
-        Dim Temp As Integer
+        Dim TempRow As Integer
 
         Dim iGroup As Integer       '選択状態枠内の工種番号
         Dim iLayer As Integer       '選択状態枠内の階層番号
-        Dim iNodeIDMax As Integer   '所持している工種の最大数(return用)
-        Dim iNodeNum As Integer     '選択されている工種の数
+        Dim iNodeIndex As Integer   '工種内の行番号(return用)
 
         ' Columns 0 to 2 are fixed columns. Room columns start at 3, so the room index is the
         ' column minus 3.
@@ -297,7 +296,7 @@ Public Class FormMain
         '選択枠以外であることを確認
 
         '入力された部屋番号を求める
-        RoomMain.GetLayerAndGroup(e.RowIndex, iLayer, iGroup, iNodeIDMax)
+        RoomMain.GetLayerAndGroup(e.RowIndex, iLayer, iGroup, iNodeIndex)
 
         '選択されているボタンをデータ数分のカウントで一部屋のデータを入力済みの判定用に使用
         Select Case Me.pEditMode
@@ -306,18 +305,10 @@ Public Class FormMain
                 RoomMain.SetTypeID(DataGridViewMain, SelectTypeIndex, iLayer, e.ColumnIndex - 3)
             Case 2 '状態設定
 
-                '入力されている工種の数を求める
-                iNodeNum = RoomMain.GetNodeCount(iGroup)
-
                 '状態設定を行う
-                If iGroup = 0 Then
-                    Temp = e.RowIndex - iNodeIDMax + (4)
-                Else
-                    Temp = e.RowIndex - iNodeIDMax + (3)
-                End If
-                Temp = e.RowIndex - iNodeIDMax + RoomMain.GetNodeCount(iGroup)
+                TempRow = e.RowIndex - iNodeIndex + RoomMain.GetNodeCount(iGroup)
                 If iGroup <> -1 Then
-                    RoomMain.StateClick(DataGridViewMain, e.ColumnIndex, Temp, SelectTypeIndex)
+                    RoomMain.StateClick(DataGridViewMain, e.ColumnIndex, TempRow, SelectTypeIndex)
                 End If
             Case 3 '色設定
                 'セルが空、それ以外の場合遷移
@@ -331,24 +322,24 @@ Public Class FormMain
                 TempColorName = RoomMain.GetColorName(SelectTypeIndex)
 
                 ' For a group -1 row, the lookup is repeated two rows down and must land in group
-                ' 0. The 2 taken from iNodeIDMax makes the next line give (row + 2) - m + 2, the
+                ' 0. The 2 taken from iNodeIndex makes the next line give (row + 2) - m + 2, the
                 ' same target as a lookup made from that lower row.
                 If iGroup = -1 Then
-                    RoomMain.GetLayerAndGroup(e.RowIndex + 2, iLayer, iGroup, iNodeIDMax)
+                    RoomMain.GetLayerAndGroup(e.RowIndex + 2, iLayer, iGroup, iNodeIndex)
                     If iGroup <> 0 Then
                         Exit Sub
                     End If
-                    iNodeIDMax = iNodeIDMax - 2
+                    iNodeIndex = iNodeIndex - 2
                 End If
 
-                Temp = e.RowIndex - iNodeIDMax + 2
+                TempRow = e.RowIndex - iNodeIndex + 2
 
                 ' The cell stores the colour name, and the back colour is taken from GetColor's
                 ' OLE value for that name. An open editor is ended first, as in SetTypeID.
                 DataGridViewMain.EndEdit()
-                DataGridViewMain.Item(e.ColumnIndex, Temp).Value = TempColorName
+                DataGridViewMain.Item(e.ColumnIndex, TempRow).Value = TempColorName
                 '選択色指定を行う
-                DataGridViewMain.Item(e.ColumnIndex, Temp).Style.BackColor = ColorTranslator.FromOle(RoomMain.GetColor(TempColorName))
+                DataGridViewMain.Item(e.ColumnIndex, TempRow).Style.BackColor = ColorTranslator.FromOle(RoomMain.GetColor(TempColorName))
 
             Case 4 '工種表示モード
 
@@ -356,14 +347,14 @@ Public Class FormMain
                 Else
                     ' The target row is offset by the selected group's position, mNodeSetIndex +
                     ' 1, with one more row in group 0 when that position is above 0.
-                    Temp = e.RowIndex - iNodeIDMax + mNodeSetIndex + 1
+                    TempRow = e.RowIndex - iNodeIndex + mNodeSetIndex + 1
 
                     If iGroup = 0 And mNodeSetIndex > 0 Then
-                        Temp = Temp + 1
+                        TempRow = TempRow + 1
                     End If
 
                     DataGridViewMain.EndEdit()
-                    DataGridViewMain.Item(e.ColumnIndex, Temp).Value = mNodeSetName(SelectTypeIndex)
+                    DataGridViewMain.Item(e.ColumnIndex, TempRow).Value = mNodeSetName(SelectTypeIndex)
 
                 End If
 
@@ -380,12 +371,12 @@ Public Class FormMain
         '色設定時のセルへと反映される色の表示
         Dim TempiLayer As Integer
         Dim TempiGroup As Integer
-        Dim TempiIDMax As Integer
+        Dim TempiIndex As Integer
 
-        RoomMain.GetLayerAndGroup(DataGridViewMain.CurrentCell.RowIndex, TempiLayer, TempiGroup, TempiIDMax)
-        ' Only when the fourth output is 2 is the edited text treated as a colour name and painted
-        ' as the cell's back colour.
-        If TempiIDMax = 2 Then
+        RoomMain.GetLayerAndGroup(DataGridViewMain.CurrentCell.RowIndex, TempiLayer, TempiGroup, TempiIndex)
+        ' Only when the row's index in its group is 2 is the edited text treated as a colour name
+        ' and painted as the cell's back colour.
+        If TempiIndex = 2 Then
             DataGridViewMain.Item(e.ColumnIndex, e.RowIndex).Style.BackColor = ColorTranslator.FromOle(RoomMain.GetColor(DataGridViewMain.Item(e.ColumnIndex, e.RowIndex).Value))
         End If
 
@@ -395,15 +386,15 @@ Public Class FormMain
         If e.KeyCode = Keys.Delete Then
 
             Dim TempiLayer As Integer
-            Dim TempiNode As Integer
-            Dim TempiIDMax As Integer
+            Dim TempiIndex As Integer
+            Dim TempiGroup As Integer
 
             '入力された部屋番号を求める
-            RoomMain.GetLayerAndGroup(DataGridViewMain.CurrentCell.RowIndex, TempiLayer, TempiIDMax, TempiNode)
+            RoomMain.GetLayerAndGroup(DataGridViewMain.CurrentCell.RowIndex, TempiLayer, TempiGroup, TempiIndex)
 
             ' Delete clears only editable room cells (column above 2) in rows whose group is 0 or
             ' above.
-            If DataGridViewMain.Item(DataGridViewMain.CurrentCell.ColumnIndex, DataGridViewMain.CurrentCell.RowIndex).ReadOnly = False And DataGridViewMain.CurrentCell.ColumnIndex > 2 And TempiIDMax >= 0 Then
+            If DataGridViewMain.Item(DataGridViewMain.CurrentCell.ColumnIndex, DataGridViewMain.CurrentCell.RowIndex).ReadOnly = False And DataGridViewMain.CurrentCell.ColumnIndex > 2 And TempiGroup >= 0 Then
                 DataGridViewMain.Item(DataGridViewMain.CurrentCell.ColumnIndex, DataGridViewMain.CurrentCell.RowIndex).Value = ""
                 RoomMain.ShowGoukei(DataGridViewMain, DataGridViewMain.CurrentCell.RowIndex)
             End If
@@ -505,24 +496,19 @@ Public Class FormMain
 
     Private Sub タイプ変更ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles タイプ変更ToolStripMenuItem.Click
         'タイプ変更メニュー
-        Dim tHitRoomMax As Integer
+        Dim tHitLayer As Integer
 
-        tHitRoomMax = RoomMain.GetLayer(HitCellRow)
+        tHitLayer = RoomMain.GetLayer(HitCellRow)
         RoomMain.SelectRoom(DataGridViewMain, HitCellCol, HitCellRow)
-        FormTypeChage.SetDefault(DataGridViewMain, 0, tHitRoomMax, HitCellCol - 3)
+        FormTypeChage.SetDefault(DataGridViewMain, 0, tHitLayer, HitCellCol - 3)
         FormTypeChage.ShowDialog(Me)
         DataGridViewMain.ClearSelection()
     End Sub
 
     Private Sub 階層タイプ指定ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 階層タイプ指定ToolStripMenuItem.Click
-        Dim tRoomMax As Integer
-        tRoomMax = HitCellRow
-        Dim tNumber As Integer
-
-        tNumber = 0
         DataGridViewMain.ClearSelection()
         RoomMain.SelectRoom(DataGridViewMain, 3, HitCellRow)
-        FormTypeChage.SetDefault(DataGridViewMain, 1, HitCellRow, tNumber)
+        FormTypeChage.SetDefault(DataGridViewMain, 1, HitCellRow, 0)
         FormTypeChage.ShowDialog(Me)
     End Sub
 
@@ -667,8 +653,6 @@ Public Class FormMain
 
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
 
-            Dim dgv As DataGridView = CType(sender, DataGridView)
-
             Dim tb As DataGridViewTextBoxEditingControl = _
                 CType(e.Control, DataGridViewTextBoxEditingControl)
 
@@ -741,7 +725,7 @@ Public Class FormMain
     ''' page count.
     ''' </summary>
     Private Sub TypeButtonsCreate(ByVal tPageNext As Integer)
-        Dim tTemp1 As Integer           '一時的な数を所持
+        Dim tIndex As Integer           '削除するボタンの番号
 
         Dim tCurrentCount As Integer    'タイプ、状態、工種の配置カウント
         Dim tWidth As Integer = 100
@@ -749,7 +733,7 @@ Public Class FormMain
 
         Dim i As Integer                '行カウント
         Dim j As Integer                '列カウント
-        Dim tTemp2 As Integer           '何かの数を所持
+        Dim tPageTop As Integer         'ページ先頭の番号を所持
 
         Dim tTypeList(,) As String
         Dim tPageMax As Integer
@@ -759,9 +743,9 @@ Public Class FormMain
 
         ' The old buttons are removed and disposed using the previous ButtonCount, before it is
         ' recalculated for the new layout.
-        For tTemp1 = 0 To ButtonCount - 1
-            PanelLeft.Controls.Remove(mButtons(tTemp1))
-            mButtons(tTemp1).Dispose()
+        For tIndex = 0 To ButtonCount - 1
+            PanelLeft.Controls.Remove(mButtons(tIndex))
+            mButtons(tIndex).Dispose()
         Next
 
         If pEditMode = 0 Then
@@ -789,7 +773,7 @@ Public Class FormMain
         ' 105 is the button width of 100 plus a 5 gap, and 72 is the space taken by the combo and
         ' page controls. A 215 wide panel gives 2 columns. A 458 high panel in type mode (height
         ' 75) gives Int(386 / 80) = 4 rows, so 8 buttons fit per page.
-        tColumnCount = Int(PanelLeft.Width / 105)   '行(一行に配置できるボタン数)
+        tColumnCount = Int(PanelLeft.Width / (tWidth + 5))   '行(一行に配置できるボタン数)
         tRowCount = Int((PanelLeft.Height - 72) / (tHeight + 5)) '列(一列に配置できるボタン数)
         ' Both counts are kept at 1 or more, so ButtonCount is never 0 past this point and
         ' mButtons(0) always exists.
@@ -855,7 +839,7 @@ Public Class FormMain
             PageCount = PageCount Mod tPageMax
         End If
 
-        tTemp2 = PageCount * ButtonCount
+        tPageTop = PageCount * ButtonCount
 
         LabelPage.Text = CStr(PageCount + 1) & "/" & CStr(tPageMax)
 
@@ -870,9 +854,9 @@ Public Class FormMain
 
         If pEditMode = 1 Then
             'タイプ情報は任意の番号が義務付けられている為
-            SelectTypeIndex = CInt(tTypeList(tTemp2, 0))
+            SelectTypeIndex = CInt(tTypeList(tPageTop, 0))
         Else
-            SelectTypeIndex = tTemp2
+            SelectTypeIndex = tPageTop
         End If
 
         ' Every slot is filled with a new Button below, so the preserved contents are all
@@ -890,7 +874,7 @@ Public Class FormMain
 
                 ' Slots past the end of the list still get a hidden Button, so the array holds no
                 ' Nothing entries when AddRange runs.
-                If tListMax - 1 < tTemp2 + tCurrentCount Then
+                If tListMax - 1 < tPageTop + tCurrentCount Then
                     'データが無い場合
                     mButtons(tCurrentCount) = New System.Windows.Forms.Button
                     '名前をボタン#にセット、位置決定、大きさ決定
@@ -908,21 +892,19 @@ Public Class FormMain
                     Select Case pEditMode
                         Case 1
                             'テキスト生成
-                            If tTemp2 + tCurrentCount = 0 Then
+                            If tPageTop + tCurrentCount = 0 Then
                                 mButtons(tCurrentCount).Text = "タイプなし"
                                 mButtons(tCurrentCount).Tag = 0
                             Else
                                 '上段タイプNO<ー>下段タイプ情報内容フラグ
-                                mButtons(tCurrentCount).Tag = tTypeList(tTemp2 + tCurrentCount, 0)
-                                mButtons(tCurrentCount).Text = ""
-                                mButtons(tCurrentCount).Text = mButtons(tCurrentCount).Text & "" & tTypeList(tTemp2 + tCurrentCount, 1) & vbCrLf
-                                mButtons(tCurrentCount).Text = mButtons(tCurrentCount).Text & vbCrLf & RoomMain.GetTypeData(CInt(tTypeList(tTemp2 + tCurrentCount, 0)), 0, 1)
+                                mButtons(tCurrentCount).Tag = tTypeList(tPageTop + tCurrentCount, 0)
+                                mButtons(tCurrentCount).Text = tTypeList(tPageTop + tCurrentCount, 1) & vbCrLf & vbCrLf & RoomMain.GetTypeData(CInt(tTypeList(tPageTop + tCurrentCount, 0)), 0, 1)
 
                             End If
                             mButtons(tCurrentCount).BackColor = Color.White
                         Case 2
                             'テキスト生成
-                            Select Case tTemp2 + tCurrentCount
+                            Select Case tPageTop + tCurrentCount
                                 Case 0
                                     '"未着手"
                                     mButtons(tCurrentCount).Text = "未着手"
@@ -948,20 +930,20 @@ Public Class FormMain
                                     mButtons(tCurrentCount).Text = "検査完了"
                                     mButtons(tCurrentCount).BackColor = ColorTranslator.FromOle(RGB(&HFF, &HDE, &HAD))
                             End Select
-                            mButtons(tCurrentCount).Text = RoomMain.GetStateName2(tTemp2 + tCurrentCount)
-                            mButtons(tCurrentCount).BackColor = ColorTranslator.FromOle(RoomMain.GetStateColor(tTemp2 + tCurrentCount))
-                            mButtons(tCurrentCount).Tag = tTemp2 + tCurrentCount
+                            mButtons(tCurrentCount).Text = RoomMain.GetStateName2(tPageTop + tCurrentCount)
+                            mButtons(tCurrentCount).BackColor = ColorTranslator.FromOle(RoomMain.GetStateColor(tPageTop + tCurrentCount))
+                            mButtons(tCurrentCount).Tag = tPageTop + tCurrentCount
                         Case 3
                             '色表示
-                            mButtons(tCurrentCount).Text = RoomMain.GetColorName(CStr(tTemp2 + tCurrentCount))
-                            mButtons(tCurrentCount).BackColor = ColorTranslator.FromOle(RoomMain.GetColor(RoomMain.GetColorName(CStr(tTemp2 + tCurrentCount))))
-                            mButtons(tCurrentCount).Tag = tTemp2 + tCurrentCount
+                            mButtons(tCurrentCount).Text = RoomMain.GetColorName(tPageTop + tCurrentCount)
+                            mButtons(tCurrentCount).BackColor = ColorTranslator.FromOle(RoomMain.GetColor(RoomMain.GetColorName(tPageTop + tCurrentCount)))
+                            mButtons(tCurrentCount).Tag = tPageTop + tCurrentCount
 
                         Case 4
                             '工種選択
-                            mButtons(tCurrentCount).Text = mNodeSetName(tTemp2 + tCurrentCount)
+                            mButtons(tCurrentCount).Text = mNodeSetName(tPageTop + tCurrentCount)
                             mButtons(tCurrentCount).BackColor = ColorTranslator.FromOle(RGB(&HFF, &HFF, &HFF))
-                            mButtons(tCurrentCount).Tag = tTemp2 + tCurrentCount
+                            mButtons(tCurrentCount).Tag = tPageTop + tCurrentCount
 
                     End Select
 
@@ -969,7 +951,7 @@ Public Class FormMain
 
                     ' For example, column j = 2, row i = 3 and height 50 give x = 110 and y = 2 *
                     ' 55 + 72 = 182.
-                    mButtons(tCurrentCount).Location = New System.Drawing.Point((j - 1) * 105 + 5, (i - 1) * (tHeight + 5) + 72)
+                    mButtons(tCurrentCount).Location = New System.Drawing.Point((j - 1) * (tWidth + 5) + 5, (i - 1) * (tHeight + 5) + 72)
                     mButtons(tCurrentCount).TextAlign = ContentAlignment.MiddleCenter
                     mButtons(tCurrentCount).Visible = True
                     AddHandler mButtons(tCurrentCount).Click, AddressOf SelectButton_Click
@@ -1008,19 +990,20 @@ Public Class FormMain
     Private Sub SelectButton_Click(sender As System.Object, e As System.EventArgs)
         ' Only positions are changed here, because all buttons on a page share the size the frame
         ' was built from.
-        Me.SelectTypeIndex = CInt(CType(sender, Button).Tag)
+        Dim tButton As Button = CType(sender, Button)
+        Me.SelectTypeIndex = CInt(tButton.Tag)
 
-        LabelShape1.Left = CType(sender, Button).Left - 1
-        LabelShape1.Top = CType(sender, Button).Top - 1
+        LabelShape1.Left = tButton.Left - 1
+        LabelShape1.Top = tButton.Top - 1
 
-        LabelShape2.Left = CType(sender, Button).Left - 1
-        LabelShape2.Top = CType(sender, Button).Top - 1
+        LabelShape2.Left = tButton.Left - 1
+        LabelShape2.Top = tButton.Top - 1
 
-        LabelShape3.Left = CType(sender, Button).Left + CType(sender, Button).Width - 3
-        LabelShape3.Top = CType(sender, Button).Top + 2
+        LabelShape3.Left = tButton.Left + tButton.Width - 3
+        LabelShape3.Top = tButton.Top + 2
 
-        LabelShape4.Left = CType(sender, Button).Left - 1
-        LabelShape4.Top = CType(sender, Button).Top + CType(sender, Button).Height - 3
+        LabelShape4.Left = tButton.Left - 1
+        LabelShape4.Top = tButton.Top + tButton.Height - 3
 
         PanelLeft.Refresh()
     End Sub
@@ -1031,23 +1014,23 @@ Public Class FormMain
             Exit Sub
         End If
 
-        Dim tNum1 As Integer
-        Dim tNum2 As Integer
+        Dim tColumns As Integer
+        Dim tRemainder As Integer
 
 
         ' The splitter snaps to a multiple of 105 plus 10, rounding up when the remainder is over
         ' 50. For example, 260 gives 2 columns and 220, and 270 gives 3 columns and 325. A snapped
         ' value maps to itself: 220 gives 220 again.
-        tNum1 = Int(SplitContainer.SplitterDistance / 105)
-        tNum2 = SplitContainer.SplitterDistance - tNum1 * 105
+        tColumns = Int(SplitContainer.SplitterDistance / 105)
+        tRemainder = SplitContainer.SplitterDistance - tColumns * 105
         '新しい数値で行/列を再設定　50を超えたら次の数へ増加
-        If tNum2 > 50 Then
-            tNum1 = tNum1 + 1
+        If tRemainder > 50 Then
+            tColumns = tColumns + 1
         End If
-        If tNum1 = 0 Then
-            tNum1 = 1
+        If tColumns = 0 Then
+            tColumns = 1
         End If
-        SplitContainer.SplitterDistance = (tNum1 * 105) + 10
+        SplitContainer.SplitterDistance = (tColumns * 105) + 10
         If pEditMode > 0 Then
             TypeButtonsCreate(0)
         End If
@@ -1130,9 +1113,9 @@ Public Class FormMain
             ' each name.
             ReDim mNodeSetName(100)
             Do While TempFile.Peek() > -1 '読み込む文字が存在しなくなるまで繰り返す
-                Dim Temp As String
-                Temp = TempFile.ReadLine
-                mNodeSetName(mNodeSetMax) = Temp.Replace(",", "")
+                Dim TempLine As String
+                TempLine = TempFile.ReadLine
+                mNodeSetName(mNodeSetMax) = TempLine.Replace(",", "")
                 mNodeSetMax = mNodeSetMax + 1
                 '使用端末の処理能力を超える様な　エリアには格納しない
                 If Me.mNodeSetMax = 100 Then
@@ -1272,21 +1255,21 @@ Public Class FormMain
 
     Private Sub 右へ移動ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 右へ移動ToolStripMenuItem.Click
         '部屋移動メニュー
-        Dim tHitRoomMax As Integer
+        Dim tHitLayer As Integer
 
-        tHitRoomMax = RoomMain.GetLayer(HitCellRow)
+        tHitLayer = RoomMain.GetLayer(HitCellRow)
         ' The right move passes -1 and the left move passes 1, each with the room index taken as
         ' the column minus 3.
-        RoomMain.MoveRoom(DataGridViewMain, -1, tHitRoomMax, HitCellCol - 3)
+        RoomMain.MoveRoom(DataGridViewMain, -1, tHitLayer, HitCellCol - 3)
 
     End Sub
 
     Private Sub 左へ移動ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles 左へ移動ToolStripMenuItem.Click
         '部屋移動メニュー
-        Dim tHitRoomMax As Integer
+        Dim tHitLayer As Integer
 
-        tHitRoomMax = RoomMain.GetLayer(HitCellRow)
-        RoomMain.MoveRoom(DataGridViewMain, 1, tHitRoomMax, HitCellCol - 3)
+        tHitLayer = RoomMain.GetLayer(HitCellRow)
+        RoomMain.MoveRoom(DataGridViewMain, 1, tHitLayer, HitCellCol - 3)
 
     End Sub
 
