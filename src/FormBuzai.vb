@@ -64,7 +64,6 @@ Public Class FormBuzai
         dtTbl.Columns.Add("Value", GetType(Integer))
         dtTbl.Rows.Add("面積", 0)
         dtTbl.Rows.Add("巾木", 1)
-        comboColumn = New DataGridViewComboBoxColumn
         comboColumn = DirectCast(DataGridViewList.Columns(7), DataGridViewComboBoxColumn)
         comboColumn.DataSource = dtTbl
         comboColumn.DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing
@@ -78,14 +77,12 @@ Public Class FormBuzai
         dtKamoku.Rows.Add("材料費", 0)
         dtKamoku.Rows.Add("労務費", 1)
         'DataGridViewBuzai単価コンボボックスセット
-        ColumnTankaType = New DataGridViewComboBoxColumn
         ColumnTankaType = DirectCast(DataGridViewBuzai.Columns(5), DataGridViewComboBoxColumn)
         ColumnTankaType.DataSource = dtKamoku
         ColumnTankaType.DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing
         ColumnTankaType.ValueMember = "Value"
         ColumnTankaType.DisplayMember = "Display"
         'DataGridViewList単価コンボボックスセット
-        ColumnTankaType = New DataGridViewComboBoxColumn
         ColumnTankaType = DirectCast(DataGridViewList.Columns(8), DataGridViewComboBoxColumn)
         ColumnTankaType.DataSource = dtKamoku
         ColumnTankaType.DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing
@@ -111,7 +108,6 @@ Public Class FormBuzai
         ' fail, and adding an existing supplier name later throws ConstraintException.
         dtShiire.PrimaryKey = New DataColumn() {dtShiire.Columns(0)}
 
-        ColumnShiire = New DataGridViewComboBoxColumn
         ColumnShiire = DirectCast(DataGridViewList.Columns(2), DataGridViewComboBoxColumn)
         ColumnShiire.DataSource = dtShiire
         ColumnShiire.DisplayStyle = DataGridViewComboBoxDisplayStyle.Nothing
@@ -119,7 +115,6 @@ Public Class FormBuzai
         ColumnShiire.DisplayMember = "Display"
         FormMain.RoomMain.SetShiireTuika(dtShiire)
 
-        ColumnTani = New DataGridViewComboBoxColumn
         ColumnTani = DirectCast(DataGridViewList.Columns(1), DataGridViewComboBoxColumn)
         dtTani.Columns.Add("Display", GetType(String))
         dtTani.Columns.Add("Value", GetType(String))
@@ -191,7 +186,6 @@ Public Class FormBuzai
     End Sub
 
     Private Sub ChangeReference()
-        Dim G1, G2 As Single
         Dim ref As String
         Dim Count As Integer
         Dim Count2 As Integer
@@ -255,16 +249,9 @@ Public Class FormBuzai
 
         ' A button that was checked but has just been hidden counts as unchecked. If no visible
         ' button from 2 to 6 is checked, the selection falls back to RadioAtai1.
-        G1 = If((RadioAtai6.Visible AndAlso RadioAtai6.Checked), 1, 0)
-        G1 = G1 Or CInt(If((RadioAtai2.Visible AndAlso RadioAtai2.Checked), 1, 0))
-
-        G2 = G1 Or CInt(If((RadioAtai3.Visible AndAlso RadioAtai3.Checked), 1, 0))
-
-        G1 = G2 Or CInt(If((RadioAtai4.Visible AndAlso RadioAtai4.Checked), 1, 0))
-
-        G2 = G1 Or CInt(If((RadioAtai5.Visible AndAlso RadioAtai5.Checked), 1, 0))
-
-        If (G1 Or G2) = 0 Then
+        If Not ((RadioAtai2.Visible AndAlso RadioAtai2.Checked) OrElse (RadioAtai3.Visible AndAlso RadioAtai3.Checked) OrElse _
+                (RadioAtai4.Visible AndAlso RadioAtai4.Checked) OrElse (RadioAtai5.Visible AndAlso RadioAtai5.Checked) OrElse _
+                (RadioAtai6.Visible AndAlso RadioAtai6.Checked)) Then
             If RadioAtai1.Visible Then
                 RadioAtai1.Checked = True
             End If
@@ -299,9 +286,7 @@ Public Class FormBuzai
     End Sub
 
     Private Sub ComboBoxBugakari_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxBugakari.SelectedIndexChanged
-        Dim id As Integer
-        id = ComboBoxBugakari.SelectedIndex
-        ShowDataGridViewBugakari(id)
+        ShowDataGridViewBugakari(ComboBoxBugakari.SelectedIndex)
     End Sub
 
     Private Sub ShowDataGridViewBugakari(ByVal tID As Integer)
@@ -336,7 +321,7 @@ Public Class FormBuzai
         Dim dgvRow As DataGridViewRow
         Dim newRow As Integer
         Dim selectRow As Integer
-        Dim ExistFlag As Integer
+        Dim existRow As Integer
         Dim f As Single, r1, r2 As Single
 
         For Each dgvRow In DataGridViewList.SelectedRows()
@@ -355,44 +340,44 @@ Public Class FormBuzai
             If RadioAtai5.Visible And RadioAtai5.Checked Then f = CSng(LabelMenseki5.Text)
             If RadioAtai6.Visible And RadioAtai6.Checked Then f = CSng(LabelMenseki6.Text)
 
-            For ExistFlag = 0 To DataGridViewBuzai.RowCount - 1
+            For existRow = 0 To DataGridViewBuzai.RowCount - 1
                 ' A match is by name only, among visible rows, which are the rows of the current
                 ' part.
-                If DataGridViewBuzai(0, ExistFlag).Visible And DataGridViewBuzai(0, ExistFlag).Value = DataGridViewList(0, selectRow).Value Then
+                If DataGridViewBuzai(0, existRow).Visible And DataGridViewBuzai(0, existRow).Value = DataGridViewList(0, selectRow).Value Then
                     If IsNumeric(DataGridViewList(5, selectRow).Value) Then
                         Sc = DataGridViewList(5, selectRow).Value
                     Else
                         Sc = 1
                     End If
-                    If DataGridViewBuzai(6, ExistFlag).Value = 0 Then Exit For
+                    If DataGridViewBuzai(6, existRow).Value = 0 Then Exit For
                     If f = 0 Then
                         Exit For
                     End If
-                    r1 = DataGridViewBuzai(1, ExistFlag).Value
+                    r1 = DataGridViewBuzai(1, existRow).Value
                     ' The added amount is the reference quantity times the yield, rounded to two
                     ' places. Example: yield 0.3 and reference 12.34 give 3.702, stored as 3.70,
                     ' so an existing 2 becomes 5.70.
                     r2 = Format(Sc * f, "0.00")
-                    DataGridViewBuzai(1, ExistFlag).Value = r1 + r2
+                    DataGridViewBuzai(1, existRow).Value = r1 + r2
                     Exit For
                 End If
             Next
 
-            ' ExistFlag reaches RowCount only when the loop ran to the end without a name match. A
+            ' existRow reaches RowCount only when the loop ran to the end without a name match. A
             ' matched row never adds a new row, even when its part ID or f is 0 and its quantity
             ' is left as is.
-            If ExistFlag = DataGridViewBuzai.RowCount Then
+            If existRow = DataGridViewBuzai.RowCount Then
 
                 newRow = DataGridViewBuzai.RowCount
                 DataGridViewBuzai.RowCount = DataGridViewBuzai.RowCount + 1
                 ' Column mapping from the list grid to the type grid: name 0→0, unit 1→2, supplier
                 ' 2→3, cost 4→4, category 8→5, part ID 9→6.
-                DataGridViewBuzai(0, CInt(newRow)).Value = DataGridViewList(0, selectRow).Value
-                DataGridViewBuzai(3, CInt(newRow)).Value = DataGridViewList(2, selectRow).Value
-                DataGridViewBuzai(4, CInt(newRow)).Value = DataGridViewList(4, selectRow).Value
-                DataGridViewBuzai(2, CInt(newRow)).Value = DataGridViewList(1, selectRow).Value
-                DataGridViewBuzai(5, CInt(newRow)).Value = DataGridViewList(8, selectRow).Value
-                DataGridViewBuzai(6, CInt(newRow)).Value = DataGridViewList(9, selectRow).Value
+                DataGridViewBuzai(0, newRow).Value = DataGridViewList(0, selectRow).Value
+                DataGridViewBuzai(3, newRow).Value = DataGridViewList(2, selectRow).Value
+                DataGridViewBuzai(4, newRow).Value = DataGridViewList(4, selectRow).Value
+                DataGridViewBuzai(2, newRow).Value = DataGridViewList(1, selectRow).Value
+                DataGridViewBuzai(5, newRow).Value = DataGridViewList(8, selectRow).Value
+                DataGridViewBuzai(6, newRow).Value = DataGridViewList(9, selectRow).Value
 
                 If IsNumeric(DataGridViewList(5, selectRow).Value) Then
                     Sc = DataGridViewList(5, selectRow).Value
@@ -403,14 +388,14 @@ Public Class FormBuzai
                 ' The new row's quantity is 0 when its part ID is 0 or f is 0, and exactly 1 when
                 ' the yield is 0. Otherwise it is yield times f. When a row already exists, a zero
                 ' yield adds nothing.
-                If DataGridViewBuzai(6, CInt(newRow)).Value = 0 Then
-                    DataGridViewBuzai(1, CInt(newRow)).Value = 0
+                If DataGridViewBuzai(6, newRow).Value = 0 Then
+                    DataGridViewBuzai(1, newRow).Value = 0
                 ElseIf f = 0 Then
-                    DataGridViewBuzai(1, CInt(newRow)).Value = 0
+                    DataGridViewBuzai(1, newRow).Value = 0
                 ElseIf Sc = 0 Then
-                    DataGridViewBuzai(1, CInt(newRow)).Value = 1
+                    DataGridViewBuzai(1, newRow).Value = 1
                 Else
-                    DataGridViewBuzai(1, CInt(newRow)).Value = Format(Sc * f, "0.00")
+                    DataGridViewBuzai(1, newRow).Value = Format(Sc * f, "0.00")
                 End If
 
             End If
@@ -591,9 +576,6 @@ Public Class FormBuzai
 
     Private Sub DataGridViewList_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridViewBuzai.EditingControlShowing, DataGridViewList.EditingControlShowing
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
-
-            Dim dgv As DataGridView
-            dgv = DirectCast(sender, DataGridView)
 
             Dim tb As DataGridViewTextBoxEditingControl
             tb = DirectCast(e.Control, DataGridViewTextBoxEditingControl)

@@ -7,18 +7,18 @@ Public Class FormColor
     Private mSelectIndex As Integer
 
     Private Sub FormColor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim mColorCount As Integer = FormMain.RoomMain.GetColorCount
+        Dim tColorCount As Integer = FormMain.RoomMain.GetColorCount
         ' ReDim takes the upper bound, so this leaves one slot past the last colour; the shift in
         ' ButtonDel_Click reads that slot.
-        ReDim mColor(mColorCount)
+        ReDim mColor(tColorCount)
         ComboBoxColor.Items.Clear()
-        For i As Integer = 0 To mColorCount - 1
+        For i As Integer = 0 To tColorCount - 1
             ' Colour names are numbered from 1; blank names are not listed, so each colour is kept
             ' at its item's index.
-            Dim mColorName As String = FormMain.RoomMain.GetColorName(i + 1)
-            If mColorName <> "" Then
-                ComboBoxColor.Items.Add(mColorName)
-                mColor(ComboBoxColor.Items.Count - 1) = FormMain.RoomMain.GetColor(mColorName)
+            Dim tColorName As String = FormMain.RoomMain.GetColorName(i + 1)
+            If tColorName <> "" Then
+                ComboBoxColor.Items.Add(tColorName)
+                mColor(ComboBoxColor.Items.Count - 1) = FormMain.RoomMain.GetColor(tColorName)
             End If
         Next
         If ComboBoxColor.Items.Count > 0 Then
@@ -34,15 +34,15 @@ Public Class FormColor
     Private Sub ButtonAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonAdd.Click
         If ComboBoxColor.Text = "" Then Exit Sub
         Dim i As Integer
-        Dim mFind As Boolean = False
+        Dim tFind As Boolean = False
         ' Exact, case-sensitive match; an existing name is selected rather than added again.
         For i = 0 To ComboBoxColor.Items.Count - 1
             If ComboBoxColor.Text = ComboBoxColor.Items(i) Then
-                mFind = True
+                tFind = True
                 Exit For
             End If
         Next
-        If mFind = True Then
+        If tFind = True Then
             ComboBoxColor.SelectedIndex = i
         Else
             ComboBoxColor.Items.Add(ComboBoxColor.Text)
@@ -56,10 +56,10 @@ Public Class FormColor
     Private Sub ButtonDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDel.Click
         Dim i As Integer
         Dim j As Integer
-        Dim mFind As Boolean = False
+        Dim tFind As Boolean = False
         For i = 0 To ComboBoxColor.Items.Count - 1
             If ComboBoxColor.Text = ComboBoxColor.Items(i) Then
-                mFind = True
+                tFind = True
                 Exit For
             End If
         Next
@@ -98,16 +98,16 @@ Public Class FormColor
     Private Sub ButtonEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonEnd.Click
         Dim i As Integer
         ' Overwrites the file with one "name,R,G,B" line per item, in Shift-JIS.
-        Dim mWriter As New IO.StreamWriter(pFilePathColorDat, False, System.Text.Encoding.GetEncoding("shift_jis"))
+        Dim tWriter As New IO.StreamWriter(pFilePathColorDat, False, System.Text.Encoding.GetEncoding("shift_jis"))
         For i = 0 To ComboBoxColor.Items.Count - 1
             PictureBoxColor.BackColor = ColorTranslator.FromOle(mColor(i))
-            Dim mText As String = ComboBoxColor.Items(i) & "," & _
+            Dim tText As String = ComboBoxColor.Items(i) & "," & _
                 PictureBoxColor.BackColor.R & "," & _
                 PictureBoxColor.BackColor.G & "," & _
                 PictureBoxColor.BackColor.B & vbCrLf
-            mWriter.Write(mText)
+            tWriter.Write(tText)
         Next
-        mWriter.Close()
+        tWriter.Close()
         ' OK tells FormMain to read the rewritten file again.
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub

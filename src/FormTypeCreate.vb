@@ -10,22 +10,22 @@ Public Class FormTypeCreate
         'データグリッドビューを並び替える
         DataGridSort(2)
         'データの並び替えを行う
-        Dim tbH(8) As Boolean
+        Dim tHides(8) As Boolean
         ' GetTypeHide fills the flags, and SetTypeHide applies them again before the grid is
         ' hidden; indexes 0..7 then set the check boxes.
-        FormMain.RoomMain.GetTypeHide(tbH)
-        FormMain.RoomMain.SetTypeHide(tbH)
+        FormMain.RoomMain.GetTypeHide(tHides)
+        FormMain.RoomMain.SetTypeHide(tHides)
         'データグリッドビューにあったデータをメインに格納する
         FormMain.RoomMain.HideTypeCreate(DataGridViewTypeCreate)
         'コントロール類の更新
-        CheckBoxYuka.Checked = tbH(0)
-        CheckBoxYukaShita.Checked = tbH(1)
-        CheckBoxHabaki.Checked = tbH(2)
-        CheckBoxKabe.Checked = tbH(3)
-        CheckBoxBord.Checked = tbH(4)
-        CheckBoxKabeShita.Checked = tbH(5)
-        CheckBoxTen.Checked = tbH(6)
-        CheckBoxTenShita.Checked = tbH(7)
+        CheckBoxYuka.Checked = tHides(0)
+        CheckBoxYukaShita.Checked = tHides(1)
+        CheckBoxHabaki.Checked = tHides(2)
+        CheckBoxKabe.Checked = tHides(3)
+        CheckBoxBord.Checked = tHides(4)
+        CheckBoxKabeShita.Checked = tHides(5)
+        CheckBoxTen.Checked = tHides(6)
+        CheckBoxTenShita.Checked = tHides(7)
     End Sub
 
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
@@ -49,18 +49,18 @@ Public Class FormTypeCreate
     End Sub
     Private Sub ButtonTypeHide_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonTypeHide.Click
         'コントロール類のデータを配列に格納する
-        Dim bT(7) As Boolean
+        Dim tHides(7) As Boolean
         ' These indexes must match the check box order used in Load.
-        bT(0) = CheckBoxYuka.Checked
-        bT(1) = CheckBoxYukaShita.Checked
-        bT(2) = CheckBoxHabaki.Checked
-        bT(3) = CheckBoxKabe.Checked
-        bT(4) = CheckBoxBord.Checked
-        bT(5) = CheckBoxKabeShita.Checked
-        bT(6) = CheckBoxTen.Checked
-        bT(7) = CheckBoxTenShita.Checked
+        tHides(0) = CheckBoxYuka.Checked
+        tHides(1) = CheckBoxYukaShita.Checked
+        tHides(2) = CheckBoxHabaki.Checked
+        tHides(3) = CheckBoxKabe.Checked
+        tHides(4) = CheckBoxBord.Checked
+        tHides(5) = CheckBoxKabeShita.Checked
+        tHides(6) = CheckBoxTen.Checked
+        tHides(7) = CheckBoxTenShita.Checked
         'データの並び替えを行う
-        FormMain.RoomMain.SetTypeHide(bT)
+        FormMain.RoomMain.SetTypeHide(tHides)
         'データグリッドビューに反映
         FormMain.RoomMain.HideTypeCreate(DataGridViewTypeCreate)
     End Sub
@@ -72,20 +72,20 @@ Public Class FormTypeCreate
     End Sub
 
     Private Sub ButtonAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonAdd.Click
-        Dim mNum As Integer = 1
+        Dim tNewID As Integer = 1
         For index As Integer = 0 To (DataGridViewTypeCreate.RowCount - 1)
             ' The new type number becomes the largest value in column 0 plus one; for 1, 3 and 2
             ' it is 4, and an empty grid gives 1.
-            If DataGridViewTypeCreate(0, index).Value >= mNum Then
-                'タイプナンバー＞＝mNumの場合+1してmNumに渡す
-                mNum = DataGridViewTypeCreate(0, index).Value + 1
+            If DataGridViewTypeCreate(0, index).Value >= tNewID Then
+                'タイプナンバー＞＝tNewIDの場合+1してtNewIDに渡す
+                tNewID = DataGridViewTypeCreate(0, index).Value + 1
             End If
         Next
         ' Setting RowCount appends one empty row at the end, which the lines below fill in.
         DataGridViewTypeCreate.RowCount = (DataGridViewTypeCreate.RowCount + 1)
-        DataGridViewTypeCreate.Item(0, (DataGridViewTypeCreate.RowCount - 1)).Value = mNum
+        DataGridViewTypeCreate.Item(0, (DataGridViewTypeCreate.RowCount - 1)).Value = tNewID
         DataGridViewTypeCreate.Item(1, (DataGridViewTypeCreate.RowCount - 1)).Value = "新規タイプ"
-        DataGridViewTypeCreate.Item(2, (DataGridViewTypeCreate.RowCount - 1)).Value = mNum.ToString
+        DataGridViewTypeCreate.Item(2, (DataGridViewTypeCreate.RowCount - 1)).Value = tNewID.ToString
         DataGridViewTypeCreate.Item(3, (DataGridViewTypeCreate.RowCount - 1)).Value = "0"
         DataGridViewTypeCreate.Item(4, (DataGridViewTypeCreate.RowCount - 1)).Value = ""
         DataGridViewTypeCreate.Item(5, (DataGridViewTypeCreate.RowCount - 1)).Value = ""
@@ -101,7 +101,6 @@ Public Class FormTypeCreate
 
             'コントロール上でキーが押されたときに発生するイベントに対し
             'ハンドラの登録
-            Dim dgv As DataGridView = CType(sender, DataGridView)
             Dim tb As DataGridViewTextBoxEditingControl _
                 = CType(e.Control, DataGridViewTextBoxEditingControl)
             ' The editing control is reused from cell to cell, so the handler is removed first;
