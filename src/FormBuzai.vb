@@ -97,10 +97,10 @@ Public Class FormBuzai
         FilePath = Application.StartupPath & "\supplier.dat"
         If System.IO.File.Exists(FilePath) Then
             Dim sr As New System.IO.StreamReader(FilePath, System.Text.Encoding.GetEncoding("shift_jis"))
-            Dim ReadLine As String = Nothing
+            Dim tLine As String = Nothing
             Do While sr.Peek() > -1
-                ReadLine = sr.ReadLine
-                dtShiire.Rows.Add(ReadLine, ReadLine)
+                tLine = sr.ReadLine
+                dtShiire.Rows.Add(tLine, tLine)
             Loop
             sr.Close()
         End If

@@ -225,7 +225,7 @@ Public Class FormMain
                     If tNodeSa = 0 Then
                         RoomMain.GetDGVData(Me.DataGridViewMain)
                     Else
-                        RoomMain.GetDGVData2(Me.DataGridViewMain, tNodeSa)
+                        RoomMain.GetDGVDataOldLayout(Me.DataGridViewMain, tNodeSa)
                     End If
                     '全データ倍数コピー
                     RoomMain.ReCreateALL(RoomCount, LayerCount, tStartValue, tUnderDefault)
@@ -841,7 +841,7 @@ Public Class FormMain
 
         tPageTop = PageCount * ButtonCount
 
-        LabelPage.Text = CStr(PageCount + 1) & "/" & CStr(tPageMax)
+        LabelPage.Text = PageCount + 1 & "/" & tPageMax
 
         If tPageMax = 1 Then
             ButtonPage.Enabled = False
@@ -930,7 +930,7 @@ Public Class FormMain
                                     mButtons(tCurrentCount).Text = "検査完了"
                                     mButtons(tCurrentCount).BackColor = ColorTranslator.FromOle(RGB(&HFF, &HDE, &HAD))
                             End Select
-                            mButtons(tCurrentCount).Text = RoomMain.GetStateName2(tPageTop + tCurrentCount)
+                            mButtons(tCurrentCount).Text = RoomMain.GetStateMenuName(tPageTop + tCurrentCount)
                             mButtons(tCurrentCount).BackColor = ColorTranslator.FromOle(RoomMain.GetStateColor(tPageTop + tCurrentCount))
                             mButtons(tCurrentCount).Tag = tPageTop + tCurrentCount
                         Case 3

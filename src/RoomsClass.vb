@@ -69,7 +69,7 @@ Public Class RoomsClass
     '状況
     Private Structure StateType
         Dim Name As String
-        Dim Name2 As String
+        Dim MenuName As String
         Dim Level As Integer
         Dim Color As Integer
     End Structure
@@ -272,7 +272,7 @@ Public Class RoomsClass
     ''' group, into Value arrays sized for the new NodeCount. tNodeSa is the number of node rows
     ''' added.
     ''' </summary>
-    Public Sub GetDGVData2(ByVal tDGV As DataGridView, ByVal tNodeSa As Integer)
+    Public Sub GetDGVDataOldLayout(ByVal tDGV As DataGridView, ByVal tNodeSa As Integer)
         '末行節が異なる場合
         Dim zLastValue As String = ""
 
@@ -1091,14 +1091,14 @@ ErrorHandler:
         Dim zXX, zNextLevel As Integer
 
         ' An empty tLevel advances one level, and after the last level wraps back to 0, which
-        ' counts as leaving the last level below. Otherwise tLevel may be a Name2 or the level
+        ' counts as leaving the last level below. Otherwise tLevel may be a MenuName or the level
         ' number as text. No match gives level 0, and the last match wins.
         If tLevel = "" Then
             zNextLevel = (LayerMain(zLayer).Rooms(tCol - 3).Main(zGroup).StateLevel + 1) Mod StateCount
         Else
             zNextLevel = 0
             For zXX = 0 To StateCount - 1
-                If tLevel = StateMain(zXX).Name2 Or tLevel = zXX.ToString Then
+                If tLevel = StateMain(zXX).MenuName Or tLevel = zXX.ToString Then
                     zNextLevel = zXX
                 End If
 
@@ -1686,7 +1686,7 @@ ErrorHandler:
             ' With more than 9 types the order is padded to two digits, e.g. "03".
             If TypeCount > 9 Then
 
-                tDGV.Item(2, zXX).Value = Format(TypeMain(zXX).ShowID, "00").ToString
+                tDGV.Item(2, zXX).Value = Format(TypeMain(zXX).ShowID, "00")
             Else
                 tDGV.Item(2, zXX).Value = TypeMain(zXX).ShowID.ToString
             End If
@@ -2104,7 +2104,7 @@ ErrorHandler:
 
     ''' <summary>
     ''' Six states, 0 to 5. The last, StateCount - 1, counts as completed in StateClick and
-    ''' ShowStatePercent. Name is shown in the grid, while Name2 is matched against typed input.
+    ''' ShowStatePercent. Name is shown in the grid, while MenuName is matched against typed input.
     ''' Level 0 shows blank.
     ''' </summary>
     Public Sub LoadState(ByVal tContextMenuStripGrid As ContextMenuStrip)
@@ -2113,47 +2113,47 @@ ErrorHandler:
 
         StateMain(0).Level = 0
         StateMain(0).Name = ""
-        StateMain(0).Name2 = "未着手"
+        StateMain(0).MenuName = "未着手"
         ' Colours are OLE values built with RGB and turned into colours with
         ' ColorTranslator.FromOle.
         StateMain(0).Color = RGB(255, 255, 255)
 
         StateMain(1).Level = 1
         StateMain(1).Name = "発注依頼"
-        StateMain(1).Name2 = "発注依頼"
+        StateMain(1).MenuName = "発注依頼"
         StateMain(1).Color = RGB(176, 224, 230)
 
         StateMain(2).Level = 2
         StateMain(2).Name = "発注完了"
-        StateMain(2).Name2 = "発注完了"
+        StateMain(2).MenuName = "発注完了"
 
         StateMain(2).Color = RGB(255, 250, 205)
         StateMain(3).Level = 3
         StateMain(3).Name = "納材確認"
-        StateMain(3).Name2 = "納材確認"
+        StateMain(3).MenuName = "納材確認"
 
 
         StateMain(3).Color = RGB(152, 251, 152)
 
         StateMain(4).Level = 4
         StateMain(4).Name = "施工完了"
-        StateMain(4).Name2 = "施工完了"
+        StateMain(4).MenuName = "施工完了"
 
 
         StateMain(4).Color = RGB(211, 211, 211)
 
         StateMain(5).Level = 5
         StateMain(5).Name = "検査完了"
-        StateMain(5).Name2 = "検査完了"
+        StateMain(5).MenuName = "検査完了"
         StateMain(5).Color = RGB(255, 222, 173)
 
         '右クリックメニューに状況を追加
         For zXX As Integer = 0 To StateCount - 1
-            AddHandler tContextMenuStripGrid.Items.Add(StateMain(zXX).Name2).Click, AddressOf FormMain.StateLevel
+            AddHandler tContextMenuStripGrid.Items.Add(StateMain(zXX).MenuName).Click, AddressOf FormMain.StateLevel
         Next
     End Sub
-    Public Function GetStateName2(ByVal tLevel As Integer) As String
-        GetStateName2 = StateMain(tLevel).Name2
+    Public Function GetStateMenuName(ByVal tLevel As Integer) As String
+        GetStateMenuName = StateMain(tLevel).MenuName
     End Function
     Public Function GetStateCount() As Integer
         GetStateCount = StateCount
