@@ -1,4 +1,4 @@
-''' <summary>J14, J15, J16 and J18: materials of a type, new materials and suppliers, references, confirm.</summary>
+''' <summary>Materials of a type, new materials and suppliers, references, confirm.</summary>
 Public Class BuzaiTests
 
     Private Shared ReadOnly ShiftJis As Text.Encoding = Text.Encoding.GetEncoding("shift_jis")
@@ -39,7 +39,7 @@ Public Class BuzaiTests
     End Sub
 
     <Fact>
-    Public Sub J14_TypeMaterialsTakeYieldTimesReferenceAndFollowTheList()
+    Public Sub TypeMaterialsTakeYieldTimesReferenceAndFollowTheList()
         Run(Sub()
                 Dim f = StartWithArea(2, "4")
                 Dim seen As New List(Of String)
@@ -107,7 +107,7 @@ Public Class BuzaiTests
     End Sub
 
     <Fact>
-    Public Sub J15_NewMaterialAndSupplierAreListedAndKept()
+    Public Sub NewMaterialAndSupplierAreListedAndKept()
         Run(Sub()
                 Dim f = StartWithArea(2, "1")
                 Dim seen As New List(Of String)
@@ -170,7 +170,7 @@ Public Class BuzaiTests
     End Sub
 
     <Fact>
-    Public Sub J16_ReferenceValuesAreKeptAndShownBesideTheRadioButtons()
+    Public Sub ReferenceValuesAreKeptAndShownBesideTheRadioButtons()
         Run(Sub()
                 Dim f = StartWithArea(2, "4")
                 ' Type B, area 6, is put first in the display order, as a click on the name header does.
@@ -214,7 +214,7 @@ Public Class BuzaiTests
     End Sub
 
     <Fact>
-    Public Sub J18_ConfirmWritesCostFileWithQuantitiesSummedOverTypedRooms()
+    Public Sub ConfirmWritesCostFileWithQuantitiesSummedOverTypedRooms()
         Run(Sub()
                 Dim f = StartWithArea(3, "1")
                 Dim g = f.DataGridViewMain
@@ -242,7 +242,7 @@ Public Class BuzaiTests
     End Sub
 
     <Fact>
-    Public Sub J18_ClosingTheWindowAsksBeforeDiscarding()
+    Public Sub ClosingTheWindowAsksBeforeDiscarding()
         Run(Sub()
                 Dim f = Start()
                 Dim seen As New List(Of String)

@@ -1,8 +1,8 @@
-''' <summary>J1, J2, J3, J13 and J17: the main window, its grid and the floors dialog.</summary>
+''' <summary>The main window, its grid and the floors dialog.</summary>
 Public Class GridTests
 
     <Fact>
-    Public Sub J1_StartShowsMaskedGroupsAndReopensTheSavedGrid()
+    Public Sub StartShowsMaskedGroupsAndReopensTheSavedGrid()
         Run(Sub()
                 Dim f = Start("1 5 10100000 0", keepPaths:=True)
                 Assert.Equal({True, True, False}, {f.CheckBoxBui0.Visible, f.CheckBoxBui1.Visible, f.CheckBoxBui2.Visible})
@@ -19,7 +19,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub J2_FloorsDialogBuildsTheGridAndResizesItKeepingEntries()
+    Public Sub FloorsDialogBuildsTheGridAndResizesItKeepingEntries()
         Run(Sub()
                 Dim f = Start("2 4 11111111 0")
                 Dim g = f.DataGridViewMain
@@ -57,7 +57,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub J2_BadCountIsRefusedAndCancelChangesNothing()
+    Public Sub BadCountIsRefusedAndCancelChangesNothing()
         Run(Sub()
                 Dim f = Start()
                 Dim rows = f.DataGridViewMain.RowCount
@@ -76,7 +76,7 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub J3_EntrySumsDeletesAndRefusesCommaAndEmptyFloorName()
+    Public Sub EntrySumsDeletesAndRefusesCommaAndEmptyFloorName()
         Run(Sub()
                 Dim f = Start()
                 Dim g = f.DataGridViewMain

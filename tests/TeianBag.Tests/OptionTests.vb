@@ -1,8 +1,8 @@
-''' <summary>J9, J10, J12, J13 and J17: colours, node-name modes, group names, hiding, save and load.</summary>
+''' <summary>Colours, node-name modes, group names, hiding, save and load.</summary>
 Public Class OptionTests
 
     <Fact>
-    Public Sub J9_ColourModePaintsARoomAndFormColorAddsAColour()
+    Public Sub ColourModePaintsARoomAndFormColorAddsAColour()
         Run(Sub()
                 Dim f = Start()
                 Dim g = f.DataGridViewMain
@@ -40,7 +40,7 @@ Public Class OptionTests
     End Sub
 
     <Fact>
-    Public Sub J9_ColoursFromTheTenthOnKeepTheirNamesColoursAndFile()
+    Public Sub ColoursFromTheTenthOnKeepTheirNamesColoursAndFile()
         Run(Sub()
                 Dim lines = Enumerable.Range(1, 11).Select(Function(i) "C" & i.ToString("00") & "," & i & ",0,0").ToArray()
                 IO.File.WriteAllLines(IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "Color.dat"), lines)
@@ -60,7 +60,7 @@ Public Class OptionTests
     End Sub
 
     <Fact>
-    Public Sub J10_NodeModeButtonsComeFromTheOptFileWhichOptionSettingCreates()
+    Public Sub NodeModeButtonsComeFromTheOptFileWhichOptionSettingCreates()
         Run(Sub()
                 Dim opt = IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "オプション.opt")
                 IO.File.WriteAllText(opt, "壁紙A" & vbCrLf & "壁紙B" & vbCrLf, Text.Encoding.GetEncoding("shift_jis"))
@@ -82,7 +82,7 @@ Public Class OptionTests
     End Sub
 
     <Fact>
-    Public Sub J12_GroupNamesAreRenamedAndADuplicateIsRefused()
+    Public Sub GroupNamesAreRenamedAndADuplicateIsRefused()
         Run(Sub()
                 Dim f = Start()
                 Dim seen As New List(Of String)
@@ -106,7 +106,7 @@ Public Class OptionTests
     End Sub
 
     <Fact>
-    Public Sub J13_UncheckedGroupsHideAndMaterialsNeedAShownGroup()
+    Public Sub UncheckedGroupsHideAndMaterialsNeedAShownGroup()
         Run(Sub()
                 Dim f = Start()
                 Dim g = f.DataGridViewMain
@@ -126,7 +126,7 @@ Public Class OptionTests
     End Sub
 
     <Fact>
-    Public Sub J17_SaveWritesTheFilesAndLoadShowsTheSavedState()
+    Public Sub SaveWritesTheFilesAndLoadShowsTheSavedState()
         Run(Sub()
                 Dim f = Start()
                 Dim g = f.DataGridViewMain

@@ -1,4 +1,4 @@
-''' <summary>J4 to J8 and J11: room types, floor copy, room moves and work states.</summary>
+''' <summary>Room types, floor copy, room moves and work states.</summary>
 Public Class RoomTests
 
     Private Shared Function TypeRow(f As FormMain, layer As Integer, Optional offset As Integer = 1) As Integer
@@ -6,7 +6,7 @@ Public Class RoomTests
     End Function
 
     <Fact>
-    Public Sub J4_TypeModeButtonsGiveAndTakeARoomsType()
+    Public Sub TypeModeButtonsGiveAndTakeARoomsType()
         Run(Sub()
                 Dim f = Start()
                 Dim g = f.DataGridViewMain
@@ -29,7 +29,7 @@ Public Class RoomTests
     End Sub
 
     <Fact>
-    Public Sub J5_TypeChangeDialogTypesOneRoomOrAWholeFloor()
+    Public Sub TypeChangeDialogTypesOneRoomOrAWholeFloor()
         Run(Sub()
                 Dim f = Start()
                 Dim g = f.DataGridViewMain
@@ -55,7 +55,7 @@ Public Class RoomTests
     End Sub
 
     <Fact>
-    Public Sub J6_FloorCopyGoesToTheNextFloorsUpAndRefusesANonNumber()
+    Public Sub FloorCopyGoesToTheNextFloorsUpAndRefusesANonNumber()
         Run(Sub()
                 Dim f = Start()
                 Dim g = f.DataGridViewMain
@@ -82,7 +82,7 @@ Public Class RoomTests
     End Sub
 
     <Fact>
-    Public Sub J7_RoomsMoveIntoTheNearestUntypedRoom()
+    Public Sub RoomsMoveIntoTheNearestUntypedRoom()
         Run(Sub()
                 Dim f = Start()
                 Dim g = f.DataGridViewMain
@@ -103,7 +103,7 @@ Public Class RoomTests
     End Sub
 
     <Fact>
-    Public Sub J8_StateMenuSetsStateColourDateAndPercent()
+    Public Sub StateMenuSetsStateColourDateAndPercent()
         Run(Sub()
                 Dim f = Start()
                 Dim g = f.DataGridViewMain
@@ -139,7 +139,7 @@ Public Class RoomTests
     End Sub
 
     <Fact>
-    Public Sub J11_RoomTypesAreAddedOnConfirmAndKeptOnCancel()
+    Public Sub RoomTypesAreAddedOnConfirmAndKeptOnCancel()
         Run(Sub()
                 Dim f = Start()
                 NewGrid(f, 2)
